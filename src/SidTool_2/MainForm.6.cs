@@ -1,0 +1,10 @@
+using System.Windows.Forms;
+using System.Web;
+using System.Web.Script.Serialization;
+
+namespace SidTool_2
+{
+    public partial class MainForm : Form
+    {
+    }
+}
