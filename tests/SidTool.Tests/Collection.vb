@@ -1,0 +1,66 @@
+''' <summary>
+''' Writes a small HVSC-like collection into a temporary folder and the sidtool.ini that points the
+''' main form at it, and hands out a fresh default instance of the main form.
+''' </summary>
+Module Collection
+    Public Function WriteSid(path As String, magic As String, title As String, author As String, released As String,
+                             subsongs As Integer, startsong As Integer, flags As Byte) As String
+        Directory.CreateDirectory(IO.Path.GetDirectoryName(path))
+        Dim header(&H7B) As Byte
+        Text.Encoding.ASCII.GetBytes(magic).CopyTo(header, 0)
+        header(5) = 2 : header(7) = &H7C
+        header(10) = &H10 : header(12) = &H10 : header(13) = 3
+        header(15) = CByte(subsongs) : header(17) = CByte(startsong)
+        Text.Encoding.ASCII.GetBytes(title).CopyTo(header, &H16)
+        Text.Encoding.ASCII.GetBytes(author).CopyTo(header, &H36)
+        Text.Encoding.ASCII.GetBytes(released).CopyTo(header, &H56)
+        header(&H77) = flags
+        File.WriteAllBytes(path, header)
+        Return path
+    End Function
+
+    Public Function MakeCollection() As String
+        Dim root = IO.Path.Combine(IO.Path.GetTempPath(), "hvsc" & Guid.NewGuid().ToString("N"))
+        WriteSid(root & "/MUSICIANS/H/Hubbard_Rob/Commando.sid", "PSID", "Commando", "Rob Hubbard", "1985 Elite", 3, 2, &H14)
+        WriteSid(root & "/MUSICIANS/H/Hubbard_Rob/Delta.sid", "RSID", "Delta", "Rob Hubbard", "1987 Thalamus", 1, 1, &H28)
+        WriteSid(root & "/GAMES/Zork.sid", "PSID", "Zork", "Unknown", "1984", 1, 1, 0)
+        Directory.CreateDirectory(root & "/DOCUMENTS")
+        File.WriteAllText(root & "/DOCUMENTS/Songlengths.txt",
+            "; /MUSICIANS/H/Hubbard_Rob/Commando.sid" & vbLf & New String("a"c, 32) & "=1:05 0:30 2:00" & vbLf)
+        File.WriteAllText(root & "/DOCUMENTS/STIL.txt",
+            "/MUSICIANS/H/Hubbard_Rob/" & vbLf & "COMMENT: Folder note." & vbLf & vbLf &
+            "/MUSICIANS/H/Hubbard_Rob/Commando.sid" & vbLf & "COMMENT: Tune note." & vbLf & vbLf)
+        Return root
+    End Function
+
+    Public ReadOnly Property StartupFile(name As String) As String
+        Get
+            Return IO.Path.Combine(Application.StartupPath, name)
+        End Get
+    End Property
+
+    ''' <summary>Writes sidtool.ini (and removes templist.stl), then shows a new main form.</summary>
+    Public Function StartForm(root As String, Optional extra As String = "") As SidTool.Sidtool
+        File.WriteAllText(StartupFile("sidtool.ini"), "<SidTool><HVSCRoot>" & root & "</HVSCRoot>" & extra & "</SidTool>")
+        File.Delete(StartupFile("templist.stl"))
+        Global.My.MyProject.Forms.Sidtool = Nothing
+        Dim form = Global.My.MyProject.Forms.Sidtool
+        form.Show()
+        Return form
+    End Function
+
+    Public Function SelectFolder(form As SidTool.Sidtool, ParamArray path() As String) As TreeNode
+        Dim nodes = form.HVSCFolderView.Nodes
+        Dim node As TreeNode = Nothing
+        For Each name In path
+            node = nodes.Cast(Of TreeNode)().First(Function(n) n.Text = name)
+            nodes = node.Nodes
+        Next
+        form.HVSCFolderView.SelectedNode = node
+        Return node
+    End Function
+
+    Public Sub SelectTune(form As SidTool.Sidtool, name As String)
+        form.SidList.SelectedNode = form.SidList.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = name)
+    End Sub
+End Module
