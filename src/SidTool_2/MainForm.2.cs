@@ -4,7 +4,6 @@ using System.IO;
 using System.Windows.Forms;
 using System.Drawing;
 using System.Security.Permissions;
-using SidTool_2.Playing;
 using System.Linq;
 using System.Collections.Generic;
 
@@ -574,7 +573,7 @@ public partial class MainForm
 	#endregion
 
 
-	private void SidPlayerOptionsToolStripMenuItem_Click(object sender, EventArgs e)
+	private void SidToolOptionsToolStripMenuItem_Click(object sender, EventArgs e)
 	{
 		var f = new OptionsForm();
 		f.ShowDialog();

@@ -169,7 +169,7 @@ namespace SidTool_2
         private void NextRandomSidAll()
         {
          
-            var nodesList = EnumerateAllTreeNodes(HVSCFolderView);
+            var nodesList = EnumerateAllTreeNodes<TreeNode>(HVSCFolderView);
             var rand = new Random();
             HVSCFolderView.BeginUpdate();
             var Item1 = rand.Next(0, nodesList.Count());

@@ -158,7 +158,7 @@ namespace SidTool_2
             // Returns an empty dictionary when the file is missing. After a read error it keeps
             // every entry parsed before the error.
             Dictionary<string, int[]> dicPlaytimes = new Dictionary<string, int[]>();
-            string sLoadpath = Path.Combine(sHVSCPath, "Documents\\Songlengths.md5");
+            string sLoadpath = Path.Combine(sHVSCPath, "DOCUMENTS\\Songlengths.md5");
             try
             {
                 if (!File.Exists(sLoadpath))
@@ -221,7 +221,7 @@ namespace SidTool_2
             try
             {
                 // Read and store
-                string sLoadpath = Path.Combine(sHVSCPath, "Documents\\STIL.txt");
+                string sLoadpath = Path.Combine(sHVSCPath, "DOCUMENTS\\STIL.txt");
                 StreamReader sr = new StreamReader(sLoadpath, Encoding.Default);
 
                 try
