@@ -116,9 +116,8 @@ Partial Public Class Sidtool
 
             Me.Cursor = Cursors.WaitCursor
 
-            ' The file name is relative, so it lands in the current working directory, which is
-            ' not necessarily the application folder.
-            SearchDB = New StreamWriter("SearchDB.txt", False, System.Text.Encoding.Default)
+            ' Written beside the program, where btnSearch_Click reads it.
+            SearchDB = New StreamWriter(Application.StartupPath + "\SearchDB.txt", False, System.Text.Encoding.Default)
 
             For a = 0 To TotalNodes - 1
                 buildDatabase(Me.HVSCFolderView.Nodes.Item(a))

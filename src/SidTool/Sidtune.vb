@@ -214,7 +214,7 @@ Public Class Sidtune
         '********************************************************************************************
         Dim line As String
         Try
-            Dim inifile = New IO.StreamReader(hvsc + "\Documents\Songlengths.txt", System.Text.Encoding.Default)
+            Dim inifile = New IO.StreamReader(hvsc + "\DOCUMENTS\Songlengths.txt", System.Text.Encoding.Default)
             Dim currentsongpath As String
             ' Builds the "; /dir/file.sid" comment line. The line after it holds this tune's
             ' times.
