@@ -63,4 +63,20 @@ Module Collection
     Public Sub SelectTune(form As SidTool.Sidtool, name As String)
         form.SidList.SelectedNode = form.SidList.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = name)
     End Sub
+
+    ''' <summary>Runs the click; each modal window that opens meanwhile is named and handed to respond, which closes it.</summary>
+    Public Function Answer(click As Action, respond As Action(Of Form)) As String()
+        Dim seen As New List(Of String)
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   Dim top = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal)
+                                   If top Is Nothing Then Return
+                                   seen.Add(top.GetType().Name)
+                                   respond(top)
+                               End Sub
+        timer.Start()
+        click()
+        timer.Stop()
+        Return seen.ToArray()
+    End Function
 End Module

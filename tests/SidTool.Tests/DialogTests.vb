@@ -1,25 +1,38 @@
 Public Class DialogTests
-    ''' <summary>Runs the click and, from inside the dialog's own message loop, records and closes it.</summary>
-    Private Shared Function Opens(form As Form, click As Action, dialog As Func(Of Form)) As Boolean
-        Dim seen = False
-        Dim timer As New Timer With {.Interval = 200}
-        AddHandler timer.Tick, Sub()
-                                   timer.Stop()
-                                   seen = dialog().Visible
-                                   dialog().Close()
-                               End Sub
-        timer.Start()
-        click()
-        Return seen
-    End Function
-
     <Fact>
     Public Sub AboutAndViceOptionsOpen()
         Dim form = StartForm(MakeCollection(), "<AutoPlayCL>False</AutoPlayCL>")
-        Dim forms = Global.My.MyProject.Forms
-        Assert.True(Opens(form, Sub() form.AboutSidtoolToolStripMenuItem1.PerformClick(), Function() forms.aboutsidtool))
-        Assert.True(Opens(form, Sub() form.GetType().GetMethod("Logo_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {form, EventArgs.Empty}), Function() forms.aboutsidtool))
-        Assert.True(Opens(form, Sub() form.ViceOptionsToolStripMenuItem.PerformClick(), Function() forms.frmViceOptions))
+        Dim close As Action(Of Form) = Sub(f) f.Close()
+        Assert.Equal({"aboutsidtool"}, Answer(Sub() form.AboutSidtoolToolStripMenuItem1.PerformClick(), close))
+        Assert.Equal({"aboutsidtool"}, Answer(Sub() form.GetType().GetMethod("Logo_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {form, EventArgs.Empty}), close))
+        Assert.Equal({"frmViceOptions"}, Answer(Sub() form.ViceOptionsToolStripMenuItem.PerformClick(), close))
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Sid2MidiRunsTheConverterWithTheDialogsOptions()
+        Dim log = StartupFile("tools/stub-player.log")
+        File.Delete(log)
+        Dim form = StartForm(MakeCollection(), "<AutoPlayCL>False</AutoPlayCL>")
+        SelectFolder(form, "MUSICIANS", "H", "Hubbard_Rob")
+        SelectTune(form, "Commando.sid")
+        Dim seen = Answer(Sub() form.Sid2Midi.PerformClick(),
+                          Sub(f)
+                              Dim options = TryCast(f, SidTool.frmSid2Midi)
+                              If options Is Nothing Then f.Close() : Return
+                              options.ptnCustom.Checked = True
+                              options.ptnCustomValue.Text = "9"
+                              options.Tempo.Text = "120,5"
+                              options.CheckEnvelope.Checked = True
+                              options.MakeMidi.PerformClick()
+                          End Sub)
+        Assert.Equal({"frmSid2Midi", "MessageBoxForm"}, seen)
+        Dim line = File.ReadAllLines(log).Single()
+        Assert.StartsWith("sid2midi -o2 -noise", line)
+        Assert.Contains(" -p2n4 ", line)
+        Assert.Contains(" -bpm120.5 ", line)
+        Assert.Contains(" -env -cwd -t", line)
+        Assert.EndsWith("Commando.sid", line)
         form.Close()
     End Sub
 End Class

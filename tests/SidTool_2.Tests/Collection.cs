@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.IO;
 using System.Linq;
 using System.Reflection;
@@ -58,4 +59,29 @@ static class Collection
 
     public static TreeNode Find(TreeNodeCollection nodes, string text) =>
         nodes.Cast<TreeNode>().First(n => n.Text.StartsWith(text));
+
+    public static T Click<T>(this MainForm form, string item) where T : ToolStripItem
+    {
+        var menuItem = form.Get<T>(item);
+        menuItem.PerformClick();
+        return menuItem;
+    }
+
+    /// <summary>Runs the click; each modal window that opens meanwhile is named and handed to answer, which closes it.</summary>
+    public static List<string> Answer(Action click, Action<Form> answer)
+    {
+        var seen = new List<string>();
+        var timer = new Timer { Interval = 200 };
+        timer.Tick += (s, e) =>
+        {
+            var top = Application.OpenForms.Cast<Form>().LastOrDefault(f => f.Modal);
+            if (top == null) return;
+            seen.Add(top.GetType().Name);
+            answer(top);
+        };
+        timer.Start();
+        click();
+        timer.Stop();
+        return seen;
+    }
 }
