@@ -146,13 +146,13 @@ Partial Public Class Sidtool
                 ' An unknown name selects no button, so player2use keeps the "sidplay2" default.
                 Dim LastUsedPlayer As String = List(0).InnerText
                 If LastUsedPlayer = "sidplay2" Then
-                    rbUseSIDplay.Select()
+                    rbUseSIDplay.Checked = True
                 ElseIf LastUsedPlayer = "tinysid" Then
-                    rbUseTinysid.Select()
+                    rbUseTinysid.Checked = True
                 ElseIf LastUsedPlayer = "hoxs64" Then
-                    rbUseHoxs64.Select()
+                    rbUseHoxs64.Checked = True
                 ElseIf LastUsedPlayer = "x64" Then
-                    rbUseVice.Select()
+                    rbUseVice.Checked = True
                 End If
             End If
 

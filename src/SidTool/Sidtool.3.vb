@@ -261,6 +261,7 @@ Partial Public Class Sidtool
                 PlayList.Items(Index - 1).Selected = True
 
                 PlayListChanged = True
+                fSavePLtemporary()
             End If
 
             PlayList.EndUpdate()
@@ -288,6 +289,7 @@ Partial Public Class Sidtool
                     PlayList.Items(Index + 1).Selected = True
 
                     PlayListChanged = True
+                    fSavePLtemporary()
                 End If
 
             Catch ex As Exception
@@ -543,6 +545,7 @@ Partial Public Class Sidtool
 
         ' Perform the sort with these new sort options.
         PlayList.Sort()
+        fSavePLtemporary()
 
     End Sub
 

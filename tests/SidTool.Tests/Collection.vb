@@ -26,7 +26,8 @@ Module Collection
         WriteSid(root & "/GAMES/Zork.sid", "PSID", "Zork", "Unknown", "1984", 1, 1, 0)
         Directory.CreateDirectory(root & "/DOCUMENTS")
         File.WriteAllText(root & "/DOCUMENTS/Songlengths.txt",
-            "; /MUSICIANS/H/Hubbard_Rob/Commando.sid" & vbLf & New String("a"c, 32) & "=1:05 0:30 2:00" & vbLf)
+            "; /MUSICIANS/H/Hubbard_Rob/Commando.sid" & vbLf & New String("a"c, 32) & "=1:05 0:30 2:00" & vbLf &
+            "; /GAMES/Zork.sid" & vbLf & New String("b"c, 32) & "=1:00" & vbLf)
         File.WriteAllText(root & "/DOCUMENTS/STIL.txt",
             "/MUSICIANS/H/Hubbard_Rob/" & vbLf & "COMMENT: Folder note." & vbLf & vbLf &
             "/MUSICIANS/H/Hubbard_Rob/Commando.sid" & vbLf & "COMMENT: Tune note." & vbLf & vbLf)
@@ -79,4 +80,15 @@ Module Collection
         timer.Stop()
         Return seen.ToArray()
     End Function
+
+    Private Const Hidden = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+
+    ''' <summary>Calls a private handler of the main form with empty event arguments, or the given ones.</summary>
+    Public Sub Handle(form As SidTool.Sidtool, name As String, Optional args As EventArgs = Nothing)
+        GetType(SidTool.Sidtool).GetMethod(name, Hidden).Invoke(form, {form, If(args, EventArgs.Empty)})
+    End Sub
+
+    Public Sub SetField(form As SidTool.Sidtool, name As String, value As Object)
+        GetType(SidTool.Sidtool).GetField(name, Hidden).SetValue(form, value)
+    End Sub
 End Module

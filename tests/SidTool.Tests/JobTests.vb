@@ -1,12 +1,191 @@
 Public Class JobTests
     <Fact>
-    Public Sub SelectingATuneShowsItsHeader()
-        Dim form = StartForm(MakeCollection(), "<AutoPlayCL>False</AutoPlayCL>")
+    Public Sub StartRestoresSettingsAndBothPlaylistLayouts()
+        Dim root = MakeCollection()
+        File.WriteAllText(StartupFile("sidtool.ini"), "<SidTool><HVSCRoot>" & root & "</HVSCRoot><LastPlayer>tinysid</LastPlayer><STILenabled>True</STILenabled>" &
+                          "<WinWidth>900</WinWidth><AutoPlayPL>True</AutoPlayPL><PLProps>11#12#13#14#15#16#</PLProps><HoxsPath>/hoxs</HoxsPath></SidTool>")
+        File.WriteAllText(StartupFile("templist.stl"), "Commando" & vbLf & "Rob Hubbard" & vbLf & "2 / 3" & vbLf & "0:30" & vbLf & "Commando.sid" & vbLf & "MUSICIANS\H\Hubbard_Rob" & vbLf & vbLf &
+                          "Rob Hubbard" & vbLf & "Delta" & vbLf & "1 / 1" & vbLf & "MUSICIANS\H\Hubbard_Rob" & vbLf & "Delta.sid" & vbLf & vbLf)
+        Global.My.MyProject.Forms.Sidtool = Nothing
+        Dim form = Global.My.MyProject.Forms.Sidtool
+        form.Show()
+        Assert.Equal({"GAMES", "MUSICIANS"}, form.HVSCFolderView.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+        Assert.True(form.rbUseTinysid.Checked)
+        Assert.True(form.cbEnableSTIL.Checked)
+        Assert.True(form.cbAutoPlayPL.Checked)
+        Assert.Equal(900, form.Width)
+        Assert.Equal(16, form.PlayList.Columns(5).Width)
+        Assert.Equal("/hoxs", form.HoxsPath)
+        Dim rows = form.PlayList.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))).ToArray()
+        Assert.Equal({"Commando|Rob Hubbard|2 / 3|0:30|Commando.sid|MUSICIANS\H\Hubbard_Rob", "Delta|Rob Hubbard|1 / 1||Delta.sid|MUSICIANS\H\Hubbard_Rob"}, rows)
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SelectingAFolderListsItsTunesAndStilText()
+        Dim form = StartForm(MakeCollection(), "<AutoPlayCL>False</AutoPlayCL><STILenabled>True</STILenabled>")
+        SelectFolder(form, "MUSICIANS", "H", "Hubbard_Rob")
+        Assert.Equal({"Commando.sid", "Delta.sid", "zzzz"}, form.SidList.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+        Assert.StartsWith("COMMENT: Folder note.", form.txtSTIL.Text)
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SelectingATuneShowsItsHeaderLengthAndStil()
+        Dim form = StartForm(MakeCollection(), "<AutoPlayCL>False</AutoPlayCL><STILenabled>True</STILenabled>")
         SelectFolder(form, "MUSICIANS", "H", "Hubbard_Rob")
         SelectTune(form, "Commando.sid")
         Assert.StartsWith("Commando", form.SidTitle.Text)
         Assert.StartsWith("Rob Hubbard", form.SidAuthor.Text)
         Assert.Equal("3", form.SIDSubsongs.Text)
+        Assert.Equal("0:30", form.Songlength.Text)
+        Assert.StartsWith("COMMENT: Tune note.", form.txtSTIL.Text)
         form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub NextAndPreviousSubtuneStayWithinTheTune()
+        Dim form = StartForm(MakeCollection(), "<AutoPlayCL>True</AutoPlayCL>")
+        SelectFolder(form, "MUSICIANS", "H", "Hubbard_Rob")
+        SelectTune(form, "Commando.sid")
+        form.NextSubTune.PerformClick()
+        Assert.Equal("3", form.SIDStartsong.Text)
+        Assert.Contains("sidplay2.exe -o3 ", File.ReadAllLines(StartupFile("tools/stub-player.log")).Last())
+        form.NextSubTune.PerformClick()
+        Assert.Equal("3", form.SIDStartsong.Text)
+        form.PrevSubTune.PerformClick() : form.PrevSubTune.PerformClick() : form.PrevSubTune.PerformClick()
+        Assert.Equal("1", form.SIDStartsong.Text)
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TimerMovesOnInEachPlayMode()
+        Dim form = StartForm(MakeCollection(), "<AutoPlayCL>True</AutoPlayCL><AutoPlayPL>True</AutoPlayPL>")
+        Dim tick = Sub()
+                       SetField(form, "tickercount", 10000)
+                       Handle(form, "Timer_Tick")
+                   End Sub
+        SelectFolder(form, "MUSICIANS", "H", "Hubbard_Rob")
+        SelectTune(form, "Commando.sid")
+        form.AddtoPlayList.PerformClick()
+        form.cbContPlay.Checked = True
+        form.cbInclSubSongs.Checked = True
+        tick()
+        Assert.Equal("3", form.SIDStartsong.Text)
+        tick()
+        Assert.Equal("Delta.sid", form.SidList.SelectedNode.Text)
+        form.AddtoPlayList.PerformClick()
+        form.cbContPlay.Checked = True
+        Assert.Equal({"MessageBoxForm"}, Answer(tick, Sub(f) f.Close()))
+
+        form.PlayList.FocusedItem = form.PlayList.Items(0)
+        form.cbContPlayPL.Checked = True
+        tick()
+        Assert.StartsWith("Delta", form.SidTitle.Text)
+
+        form.cbContPlayPL.Checked = False
+        form.cbRandomPlay.Checked = True
+        tick()
+        Assert.Equal(1, form.SearchResults.Items.Count)
+        Answer(Sub() form.Close(), Sub(f) f.DialogResult = DialogResult.No)
+    End Sub
+
+    <Fact>
+    Public Sub PlaylistEditsAreKeptInTemplist()
+        Dim form = StartForm(MakeCollection(), "<AutoPlayCL>False</AutoPlayCL>")
+        Dim templist = Function() File.ReadAllLines(StartupFile("templist.stl")).Where(Function(l) l.EndsWith(".sid")).ToArray()
+        SelectFolder(form, "MUSICIANS", "H", "Hubbard_Rob")
+        SelectTune(form, "Commando.sid")
+        form.AddtoPlayList.PerformClick()
+        Assert.Equal({"Commando", "Rob Hubbard", "2 / 3", "0:30", "Commando.sid", "MUSICIANS\H\Hubbard_Rob", ""}, File.ReadAllLines(StartupFile("templist.stl")).Select(Function(l) l.TrimEnd(ChrW(0))))
+        SelectTune(form, "Delta.sid")
+        form.AddtoPlayList.PerformClick()
+        form.PlayList.Items(1).Selected = True
+        form.btnPlayOrderUp.PerformClick()
+        Assert.Equal({"Delta.sid", "Commando.sid"}, templist())
+        form.PlayList.Items(0).Selected = True
+        form.btnPlayOrderDown.PerformClick()
+        Assert.Equal({"Commando.sid", "Delta.sid"}, templist())
+        Handle(form, "PlayList_ColumnClick", New ColumnClickEventArgs(0))
+        Handle(form, "PlayList_ColumnClick", New ColumnClickEventArgs(0))
+        Assert.Equal({"Delta", "Commando"}, form.PlayList.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text.TrimEnd(ChrW(0))))
+        Assert.Equal({"Delta.sid", "Commando.sid"}, templist())
+        form.PlayList.FocusedItem = form.PlayList.Items(0)
+        form.PlayList.Items(0).Selected = True
+        form.RemovefromPlayList.PerformClick()
+        Assert.Equal({"Commando.sid"}, templist())
+        Assert.Equal({"MessageBoxForm"}, Answer(Sub() form.Close(), Sub(f) f.DialogResult = DialogResult.No))
+    End Sub
+
+    <Fact>
+    Public Sub SimpleSearchPrunesTheTreeAndResetRestoresIt()
+        Dim form = StartForm(MakeCollection(), "<AutoPlayCL>False</AutoPlayCL>")
+        form.Search.Text = "Com and"
+        form.btnSearch.PerformClick()
+        Assert.Equal({"MUSICIANS"}, form.HVSCFolderView.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+        form.btnresetSearch.PerformClick()
+        Assert.Equal({"GAMES", "MUSICIANS"}, form.HVSCFolderView.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub BuildingTheSearchDatabaseWritesAndSearchesIt()
+        Dim form = StartForm(MakeCollection(), "<AutoPlayCL>False</AutoPlayCL>")
+        form.rbAdvancedSearch.Checked = True
+        form.Search.Text = "thalamus"
+        Assert.Equal({"MessageBoxForm"}, Answer(Sub() form.BuildSearchDatabaseToolStripMenuItem.PerformClick(), Sub(f) f.DialogResult = DialogResult.Yes))
+        Assert.Contains("Zork.sid", File.ReadAllLines(StartupFile("SearchDB.txt")))
+        Assert.Equal({"Delta"}, form.SearchResults.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text.TrimEnd(ChrW(0))))
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub StilSearchListsMatchingTunes()
+        Dim form = StartForm(MakeCollection(), "<AutoPlayCL>False</AutoPlayCL>")
+        form.rbSTILSearch.Checked = True
+        form.Search.Text = "tune note"
+        form.btnSearch.PerformClick()
+        Assert.Equal({"Commando"}, form.SearchResults.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text.TrimEnd(ChrW(0))))
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ViceOptionsBuildTheOptionStringAndAreSaved()
+        Dim form = StartForm(MakeCollection(), "<AutoPlayCL>False</AutoPlayCL>")
+        Answer(Sub() form.ViceOptionsToolStripMenuItem.PerformClick(),
+               Sub(f)
+                   Dim vice = CType(f, SidTool.frmViceOptions)
+                   vice.soundsync.Value = 2
+                   vice.vicesampling.Value = 1
+                   vice.cbsidstereo.Checked = True
+                   vice.btnViceOptnsOK.PerformClick()
+               End Sub)
+        Assert.Equal("-soundsync 2 -residsamp 1 +sidfilters -sidstereo", form.ViceOptionString)
+        Assert.Contains("<ViceSidStereo>-sidstereo</ViceSidStereo>", File.ReadAllText(StartupFile("sidtool.ini")))
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CtrlCCopiesTheTunesStilPath()
+        Dim form = StartForm(MakeCollection(), "<AutoPlayCL>False</AutoPlayCL>")
+        SelectFolder(form, "MUSICIANS", "H", "Hubbard_Rob")
+        SelectTune(form, "Commando.sid")
+        Handle(form, "Me_KeyPress", New KeyEventArgs(Keys.Control Or Keys.C))
+        Assert.Equal("/MUSICIANS/H/Hubbard_Rob/Commando.sid", Clipboard.GetText())
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ExitStopsThePlayerAndWritesTheIni()
+        Dim root = MakeCollection()
+        Dim form = StartForm(root, "<AutoPlayCL>True</AutoPlayCL>")
+        SelectFolder(form, "GAMES")
+        SelectTune(form, "Zork.sid")
+        form.ToolStripMenuItem2.PerformClick()
+        Assert.Empty(Process.GetProcessesByName("sidplay2"))
+        Dim ini = File.ReadAllText(StartupFile("sidtool.ini"))
+        Assert.Contains("<HVSCRoot>" & root & "</HVSCRoot>", ini)
+        Assert.Contains("<LastPlayer>sidplay2</LastPlayer>", ini)
+        Assert.Contains("<LastSID>Zork.sid</LastSID>", ini)
     End Sub
 End Class
