@@ -91,4 +91,31 @@ Module Collection
     Public Sub SetField(form As SidTool.Sidtool, name As String, value As Object)
         GetType(SidTool.Sidtool).GetField(name, Hidden).SetValue(form, value)
     End Sub
+
+    ''' <summary>Types the file name into a file dialog and presses its Save or Open button.</summary>
+    Public Sub Choose(dialog As Form, fileName As String)
+        Dim controls As New List(Of Control)
+        Dim walk As Action(Of Control) = Sub(c)
+                                             controls.Add(c)
+                                             For Each child As Control In c.Controls
+                                                 walk(child)
+                                             Next
+                                         End Sub
+        walk(dialog)
+        controls.OfType(Of ComboBox)().First(Function(c) c.Visible AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
+        controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Save" OrElse b.Text.Replace("&", "") = "Open").PerformClick()
+    End Sub
+
+    ''' <summary>Opens the folder dialog's tree from My Computer down to the folder, selects it and presses OK.</summary>
+    Public Sub ChooseFolder(dialog As Form, folder As String)
+        Dim tree = dialog.Controls.OfType(Of TreeView)().Single()
+        Dim realPath = Function(n As TreeNode) CStr(n.GetType().GetProperty("RealPath", Hidden Or Reflection.BindingFlags.Public).GetValue(n))
+        Dim node = tree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) realPath(n) = "MyComputer://")
+        Do Until realPath(node) = folder
+            node.Expand()
+            node = node.Nodes.Cast(Of TreeNode)().Single(Function(n) folder = realPath(n) OrElse folder.StartsWith(realPath(n).TrimEnd("/"c) & "/"))
+        Loop
+        tree.SelectedNode = node
+        dialog.Controls.OfType(Of Button)().Single(Function(b) b.Text = "OK").PerformClick()
+    End Sub
 End Module

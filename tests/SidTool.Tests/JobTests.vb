@@ -188,4 +188,39 @@ Public Class JobTests
         Assert.Contains("<LastPlayer>sidplay2</LastPlayer>", ini)
         Assert.Contains("<LastSID>Zork.sid</LastSID>", ini)
     End Sub
+
+    <Fact>
+    Public Sub PlaylistSaveAndLoad()
+        Dim form = StartForm(MakeCollection(), "<AutoPlayCL>False</AutoPlayCL>")
+        Dim saved = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        SelectFolder(form, "MUSICIANS", "H", "Hubbard_Rob")
+        SelectTune(form, "Commando.sid")
+        form.AddtoPlayList.PerformClick()
+        Answer(Sub() form.btnSavePL.PerformClick(), Sub(f) Choose(f, saved))
+        Assert.Equal("Commando.sid", File.ReadAllLines(saved & ".stl")(4))
+        Assert.False(File.Exists(StartupFile("templist.stl")))
+        form.PlayList.Items.Clear()
+        Answer(Sub() form.btnLoadPL.PerformClick(), Sub(f) Choose(f, saved & ".stl"))
+        Assert.Equal("Commando.sid", form.PlayList.Items(0).SubItems(4).Text)
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub HvscAndHoxs64FoldersAreAskedForAndSaved()
+        Dim first = MakeCollection(), second = MakeCollection()
+        Directory.Delete(second & "/GAMES", True)
+        File.Delete(StartupFile("sidtool.ini"))
+        Global.My.MyProject.Forms.Sidtool = Nothing
+        Dim form = Global.My.MyProject.Forms.Sidtool
+        Assert.Equal({"DialogForm"}, Answer(Sub() form.Show(), Sub(f) ChooseFolder(f, first)))
+        Assert.Equal({"GAMES", "MUSICIANS"}, form.HVSCFolderView.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+        Answer(Sub() form.SetHVSCPathToolStripMenuItem.PerformClick(), Sub(f) ChooseFolder(f, second))
+        Assert.Equal({"MUSICIANS"}, form.HVSCFolderView.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+        Assert.Contains("<HVSCRoot>" & second & "</HVSCRoot>", File.ReadAllText(StartupFile("sidtool.ini")))
+        Answer(Sub() form.SetHoxs64PathToolStripMenuItem.PerformClick(), Sub(f) ChooseFolder(f, first))
+        Assert.Contains("<HoxsPath>" & first & "</HoxsPath>", File.ReadAllText(StartupFile("sidtool.ini")))
+        Answer(Sub() form.OtherOptionsToolStripMenuItem.PerformClick(), Sub(f) ChooseFolder(f, second))
+        Assert.Contains("<HoxsPath>" & second & "</HoxsPath>", File.ReadAllText(StartupFile("sidtool.ini")))
+        form.Close()
+    End Sub
 End Class

@@ -2,13 +2,14 @@ Public Class PlayerTests
     Private Shared ReadOnly Log As String = StartupFile("tools/stub-player.log")
 
     <Fact>
-    Public Sub AutoplayStartsSidplay2()
+    Public Sub AutoplayStartsSidplay2AtTheChosenPriority()
         File.Delete(Log)
         Dim form = StartForm(MakeCollection(), "<AutoPlayCL>True</AutoPlayCL>")
+        form.sbPriority.SelectedIndex = 2
         SelectFolder(form, "MUSICIANS", "H", "Hubbard_Rob")
         SelectTune(form, "Commando.sid")
         Assert.Contains("sidplay2.exe -o2 ", File.ReadAllText(Log))
-        Assert.NotEmpty(Process.GetProcessesByName("sidplay2"))
+        Assert.Equal(ProcessPriorityClass.High, Process.GetProcessesByName("sidplay2").Single().PriorityClass)
         form.Close()
         Assert.Empty(Process.GetProcessesByName("sidplay2"))
     End Sub
