@@ -218,13 +218,11 @@ Partial Public Class Sidtool
         ToolTip1.SetToolTip(rbUseSIDplay, "Use SIDplay2 for playing")
         ToolTip1.SetToolTip(rbUseTinysid, "Use TinySID for playing")
         ToolTip1.SetToolTip(Search, "Enter search pattern without .sid extension. Use space as wildcard (*)")
-        'Create an instance of a ListView column sorter and assign it 
-        ' to the ListView control.
+        'Create the ListView column sorters. A column click sets one on its list for that sort
+        ' only: while set, every added row is sorted in at once, by a column it may not have yet.
         lvwColumnSorter = New ListViewColumnSorter()
         ' Separate sorters so each list keeps its own sort column and order.
         lvwColumnSorter2 = New ListViewColumnSorter()
-        SearchResults.ListViewItemSorter = lvwColumnSorter
-        PlayList.ListViewItemSorter = lvwColumnSorter2
 
     End Sub
 

@@ -523,7 +523,9 @@ Partial Public Class Sidtool
             lvwColumnSorter.Order = System.Windows.Forms.SortOrder.Ascending
         End If
 
+        SearchResults.ListViewItemSorter = lvwColumnSorter
         SearchResults.Sort()
+        SearchResults.ListViewItemSorter = Nothing
 
     End Sub
 
@@ -544,7 +546,9 @@ Partial Public Class Sidtool
         End If
 
         ' Perform the sort with these new sort options.
+        PlayList.ListViewItemSorter = lvwColumnSorter2
         PlayList.Sort()
+        PlayList.ListViewItemSorter = Nothing
         fSavePLtemporary()
 
     End Sub

@@ -485,9 +485,9 @@ public partial class MainForm
 		foreach (var file in files)
 		{
 			var entries = "no results";
-			// The path is made relative by removing the sHvscPath + "\" prefix.
+			// The folder is made relative by removing the sHvscPath + "\" prefix, e.g. "GAMES\A-F".
 			Sid = new
-				SidTune(sHvscPath, olddir.Replace(sHvscPath + @"\", "") + @"\" + dir,
+				SidTune(sHvscPath, (olddir + @"\" + dir).Replace(sHvscPath + @"\", ""),
 					file.Name, "");
 			sidDetails = Sid.GetSidDetails();
 			// Runs the body exactly once: 1 > 0 passes, then 0 > 0 ends the loop.
@@ -495,7 +495,7 @@ public partial class MainForm
 			{
 				// Record layout: relative folder '#' file name '#', then sixteen fields each
 				// ending in '|', then CRLF.
-				entries = olddir.Replace(sHvscPath + @"\", "") + @"\" + dir + '#' + file.Name + '#';
+				entries = (olddir + @"\" + dir).Replace(sHvscPath + @"\", "") + '#' + file.Name + '#';
 				entries = entries + sidDetails.Md5 + @"|";
 				entries = entries + sidDetails.Title + @"|";
 				entries = entries + sidDetails.Author + @"|";
@@ -577,5 +577,6 @@ public partial class MainForm
 	{
 		var f = new OptionsForm();
 		f.ShowDialog();
+		options = f.GetOptions();
 	}
 }

@@ -14,7 +14,7 @@ namespace SidTool_2
 		private void LoadTop100FromSidtooldeToolStripMenuItem_Click(object sender, EventArgs e)
 		{
 			string response;
-			HttpWebRequest request = WebRequest.CreateHttp("https://playlists.example/playlist.php");
+			HttpWebRequest request = WebRequest.CreateHttp(Properties.Settings.Default.Top100Url);
 			using (HttpWebResponse response1 = (HttpWebResponse)request.GetResponse())
 			{
 				using (StreamReader reader = new StreamReader(response1.GetResponseStream()))

@@ -1,9 +1,9 @@
 using System;
 using System.Collections.Generic;
-using System.Diagnostics;
 using System.IO;
 using System.Linq;
 using System.Text.RegularExpressions;
+using System.Threading;
 using System.Windows.Forms;
 using System.Web;
 using System.Web.Script.Serialization;
@@ -63,21 +63,26 @@ namespace SidTool_2
                 if (options.Lastsid != "") SidList.SelectedNode = GetNodeFromPath(SidList.Nodes, options.Lastsid);
             }
 
-            PlayList.ListViewItemSorter = lvwColumnSorter;
             SetWindowTitle();
+            // The timer runs while the program runs, so a link handed over in clreq.txt is read.
+            Timer.Start();
         }
 
         private void CommandLineRun(object sender, EventArgs e)
         {
             var args = Environment.GetCommandLineArgs();
             if (args.Length < 2 || !args[1].StartsWith("sidtool:")) return;
-            // A running SidTool takes the link over through clreq.txt, which its timer reads.
-            if (Process.GetProcessesByName(Process.GetCurrentProcess().ProcessName).Length > 1)
+            // A running SidTool takes the link over through clreq.txt: its timer reads and deletes
+            // the file within a second. (Under Mono other instances don't show this process name.)
+            var sRequest = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "clreq.txt");
+            File.WriteAllText(sRequest, args[1]);
+            for (var i = 0; i < 25 && File.Exists(sRequest); i++) Thread.Sleep(100);
+            if (!File.Exists(sRequest))
             {
-                File.WriteAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "clreq.txt"), args[1]);
                 Close();
                 return;
             }
+            File.Delete(sRequest);
             ProcessCommandLineRun(args[1]);
         }
 
@@ -185,11 +190,14 @@ namespace SidTool_2
 
         private void TickerStop()
         {
-            Timer.Stop();
+            iTickercount = 0;
         }
 
         private void HVSCFolderView_AfterSelect(object sender, TreeViewEventArgs e)
         {
+            // Under Mono, removing the selected tune selects the next one, which would then load
+            // from the new folder; with no selection Clear loads nothing.
+            SidList.SelectedNode = null;
             SidList.Nodes.Clear();
             var sFolder = GetPathFromNodeName(e.Node.FullPath);
             foreach (var file in new DirectoryInfo(sHvscPath + @"\" + sFolder).GetFiles("*.sid"))
@@ -236,7 +244,11 @@ namespace SidTool_2
                 lvwColumnSorter.SortColumn = e.Column;
                 lvwColumnSorter.Order = SortOrder.Ascending;
             }
+            // The sorter is set for this sort only: while set, every added row is sorted in at once,
+            // by a column it may not have yet.
+            PlayList.ListViewItemSorter = lvwColumnSorter;
             PlayList.Sort();
+            PlayList.ListViewItemSorter = null;
         }
     }
 }

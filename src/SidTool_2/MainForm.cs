@@ -37,6 +37,8 @@ namespace SidTool_2
                     File.Delete(txtfile);
                     UiTools.ShowErrorBox("An error occured trying to play sidtool:// link");
                 }
+            // Nothing plays: the ticks only wait for a link in clreq.txt.
+            if (!bIsPlaying) return;
             // The display treats each tick as one second. Seconds are padded to two digits, e.g.
             // 65 ticks show seconds "05".
             var sPlayMins = Convert.ToString(Convert.ToDouble(iTickercount / 60));
@@ -276,7 +278,7 @@ namespace SidTool_2
                     if (dicSTILDetails != null)
                     {
                         var sComposerNode = tn.FullPath.Replace('\\', '/');
-                        var sKeyName = "/" + GetPathFromNodeName(sComposerNode) + "/" + Sid;
+                        var sKeyName = "/" + GetPathFromNodeName(sComposerNode) + "/" + Sid.Name;
                         if (dicSTILDetails.ContainsKey(sKeyName))
                         {
                             var reg = new Regex(sSearchPattern, RegexOptions.IgnoreCase);
@@ -293,12 +295,12 @@ namespace SidTool_2
                     SetStatusText("Searching database...");
 
                     if (dicSearchDB != null)
-                        if (dicSearchDB.ContainsKey(GetPathFromNodeName(tn.FullPath) + @"\" + Sid))
+                        if (dicSearchDB.ContainsKey(GetPathFromNodeName(tn.FullPath) + @"\" + Sid.Name))
                         {
                             // Database entries are matched with the wildcard pattern turned into a
                             // regex, ignoring case.
                             var reg = new Regex(WildCardToRegular(sSearchPattern), RegexOptions.IgnoreCase);
-                            var sValue = dicSearchDB[GetPathFromNodeName(tn.FullPath) + @"\" + Sid]
+                            var sValue = dicSearchDB[GetPathFromNodeName(tn.FullPath) + @"\" + Sid.Name]
                                 .ToString();
                             if (reg.IsMatch(sValue))
                             {

@@ -106,14 +106,18 @@ Public Class JobTests
         form.PlayList.Items(0).Selected = True
         form.btnPlayOrderDown.PerformClick()
         Assert.Equal({"Commando.sid", "Delta.sid"}, templist())
-        Handle(form, "PlayList_ColumnClick", New ColumnClickEventArgs(0))
-        Handle(form, "PlayList_ColumnClick", New ColumnClickEventArgs(0))
+        Handle(form, "PlayList_ColumnClick", New ColumnClickEventArgs(4))
+        Handle(form, "PlayList_ColumnClick", New ColumnClickEventArgs(4))
         Assert.Equal({"Delta", "Commando"}, form.PlayList.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text.TrimEnd(ChrW(0))))
         Assert.Equal({"Delta.sid", "Commando.sid"}, templist())
+        SelectFolder(form, "GAMES")
+        SelectTune(form, "Zork.sid")
+        form.AddtoPlayList.PerformClick()
+        Assert.Equal({"Delta.sid", "Commando.sid", "Zork.sid"}, templist())
         form.PlayList.FocusedItem = form.PlayList.Items(0)
         form.PlayList.Items(0).Selected = True
         form.RemovefromPlayList.PerformClick()
-        Assert.Equal({"Commando.sid"}, templist())
+        Assert.Equal({"Commando.sid", "Zork.sid"}, templist())
         Assert.Equal({"MessageBoxForm"}, Answer(Sub() form.Close(), Sub(f) f.DialogResult = DialogResult.No))
     End Sub
 

@@ -12,5 +12,14 @@ namespace SidTool_2.Properties {
                 return defaultInstance;
             }
         }
+        
+        [global::System.Configuration.ApplicationScopedSettingAttribute()]
+        [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
+        [global::System.Configuration.DefaultSettingValueAttribute("https://playlists.example/playlist.php")]
+        public string Top100Url {
+            get {
+                return ((string)(this["Top100Url"]));
+            }
+        }
     }
 }
