@@ -86,7 +86,7 @@ namespace SidTool_2
                     if (opts.ForceSidSpeed)
                     {
                         ProcessStartInfo startInfo4 = process.StartInfo;
-                        startInfo4.Arguments = startInfo4.Arguments + "-" + opts.SidSpeed.ToLower() + " ";
+                        startInfo4.Arguments = startInfo4.Arguments + " -" + opts.SidSpeed.ToLower() + " ";
                     }
                     // The confirm-exit flag is added only when the player window is visible.
                     if (opts.WindowStyle != "Hidden")
@@ -111,7 +111,7 @@ namespace SidTool_2
                     if (opts.ForceSidSpeed)
                     {
                         ProcessStartInfo startInfo8 = process.StartInfo;
-                        startInfo8.Arguments = startInfo8.Arguments + "-" + opts.SidSpeed.ToLower() + " ";
+                        startInfo8.Arguments = startInfo8.Arguments + " -" + opts.SidSpeed.ToLower() + " ";
                     }
                     if (opts.WindowStyle != "Hidden")
                     {

@@ -16,17 +16,17 @@ using SidTool_2;
 /// </summary>
 static class Collection
 {
-    public static string WriteSid(string path, string title, string author, int subsongs)
+    public static string WriteSid(string path, string title, string author, int subsongs, string magic = "PSID", byte flags = 0x14)
     {
         Directory.CreateDirectory(Path.GetDirectoryName(path));
         var header = new byte[0x7C + 4];
-        Encoding.ASCII.GetBytes("PSID").CopyTo(header, 0);
+        Encoding.ASCII.GetBytes(magic).CopyTo(header, 0);
         header[5] = 2; header[7] = 0x7C; header[10] = 0x10; header[12] = 0x10; header[13] = 3;
         header[15] = (byte)subsongs; header[17] = 1;
         Encoding.ASCII.GetBytes(title).CopyTo(header, 0x16);
         Encoding.ASCII.GetBytes(author).CopyTo(header, 0x36);
         Encoding.ASCII.GetBytes("1987").CopyTo(header, 0x56);
-        header[0x77] = 0x14;
+        header[0x77] = flags;
         File.WriteAllBytes(path, header);
         return string.Concat(MD5.Create().ComputeHash(header).Select(b => b.ToString("x2")));
     }
@@ -112,6 +112,13 @@ static class Collection
         Walk(dialog);
         controls.OfType<ComboBox>().First(c => c.Visible && c.DropDownStyle == ComboBoxStyle.DropDown).Text = fileName;
         controls.OfType<Button>().First(b => b.Text.Replace("&", "") is "Save" or "Open").PerformClick();
+    }
+
+    /// <summary>Stops the player, which outlives a closed window, and closes the window.</summary>
+    public static void Quit(this MainForm form)
+    {
+        form.Get<Button>("BtnStopPlaying").PerformClick();
+        form.Close();
     }
 
     public static T Get<T>(this MainForm form, string name) =>

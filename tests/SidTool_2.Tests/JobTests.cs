@@ -27,7 +27,7 @@ public class JobTests
         Assert.Equal(new[] { "DialogForm" }, Answer(form.Show, f => ChooseFolder(f, root)));
         Assert.Equal(new[] { "GAMES (1)", "MUSICIANS (0)" }, Texts(form.Get<TreeView>("HVSCFolderView").Nodes));
         Assert.Contains("cfg_HvscPath=" + root, File.ReadAllLines(Ini));
-        form.Close();
+        form.Quit();
     }
 
     [Fact]
@@ -40,7 +40,7 @@ public class JobTests
         Assert.Equal(new[] { "Shades" }, Column(form.Get<ListView>("PlayList"), 0));
         Assert.StartsWith("Great Giana Sisters", form.Get<TextBox>("lblSidTitle").Text);
         Assert.Equal(800, form.Width);
-        form.Close();
+        form.Quit();
     }
 
     [Fact]
@@ -56,7 +56,7 @@ public class JobTests
         Assert.StartsWith("Chris Huelsbeck", form.Get<TextBox>("lblSidAuthor").Text);
         Assert.Equal("03:12", form.Get<TextBox>("lblSidSongLength").Text);
         Assert.Contains("COMMENT: Tune note.", form.Get<RichTextBox>("lblSTILInfo").Text);
-        form.Close();
+        form.Quit();
     }
 
     [Fact]
@@ -72,7 +72,7 @@ public class JobTests
         Assert.NotEmpty(Process.GetProcessesByName("sidplayfp.exe").Concat(Process.GetProcessesByName("sidplayfp")));
         form.Get<Button>("BtnStopPlaying").PerformClick();
         Assert.Empty(Process.GetProcessesByName("sidplayfp.exe").Concat(Process.GetProcessesByName("sidplayfp")));
-        form.Close();
+        form.Quit();
     }
 
     [Fact]
@@ -92,7 +92,7 @@ public class JobTests
         Assert.NotEqual(first, list.SelectedNode.Text);
         form.Get<Button>("BtnPrevSid").PerformClick();
         Assert.Equal(first, list.SelectedNode.Text);
-        form.Close();
+        form.Quit();
     }
 
     [Fact]
@@ -111,7 +111,7 @@ public class JobTests
         Tick(1000);
         Assert.Equal("3", song.Text);
         Assert.True(Logged("sidplay", " -o3 "));
-        form.Close();
+        form.Quit();
     }
 
     [Fact]
@@ -132,7 +132,7 @@ public class JobTests
         form.Set("sPlayMode", "playlist");
         form.Get<Button>("BtnNextSid").PerformClick();
         Assert.Equal(System.Drawing.SystemColors.ActiveCaption, form.Get<ListView>("PlayList").Items[0].BackColor);
-        form.Close();
+        form.Quit();
     }
 
     [Fact]
@@ -172,7 +172,7 @@ public class JobTests
         Assert.True(Logged("sidplay", "Great_Giana_Sisters.sid"));
         form.Get<ToolStripMenuItem>("PlayShowInHvscMenuItem").PerformClick();
         Assert.Equal("Great_Giana_Sisters.sid", form.Get<TreeView>("SidList").SelectedNode.Text);
-        form.Close();
+        form.Quit();
     }
 
     [Fact]
@@ -187,7 +187,7 @@ public class JobTests
             f => { if (f.GetType().Name == "DialogForm") ChooseFile(f, spl); else f.Close(); });
         Assert.Equal(new[] { "Shades|Chris Huelsbeck|1 / 1||Shades.sid|MUSICIANS\\H\\Huelsbeck_Chris|1987|6581|" },
             form.Get<ListView>("PlayList").Items.Cast<ListViewItem>().Select(i => string.Join("|", i.SubItems.Cast<ListViewItem.ListViewSubItem>().Select(s => s.Text.TrimEnd('\0')))));
-        form.Close();
+        form.Quit();
     }
 
     [Fact]
@@ -210,7 +210,7 @@ public class JobTests
             Assert.Equal(new[] { "1 / 1", "1 / 3", "1 / 1" }, Column(playlist, 2));
             Assert.Equal(new[] { "0:00", "3:12", "2:05" }, Column(playlist, 3));
             Assert.Equal(@"MUSICIANS\H\Huelsbeck_Chris", playlist.Items[1].SubItems[5].Text);
-            form.Close();
+            form.Quit();
         }
         finally
         {
@@ -249,7 +249,7 @@ public class JobTests
         search.Text = "Unknown";
         Answer(form.Get<Button>("BtnSearch").PerformClick, f => f.Close());
         Assert.Equal(new[] { "GAMES (1)" }, Texts(tree.Nodes));
-        form.Close();
+        form.Quit();
     }
 
     [Fact]
@@ -266,7 +266,7 @@ public class JobTests
         form.Select("MUSICIANS", "H", "Huelsbeck_Chris", "Shades.sid");
         form.Get<Button>("BtnStartPlaying").PerformClick();
         Assert.True(Logged("WinVice/bin", "vsid.exe -tune 1 "));
-        form.Close();
+        form.Quit();
     }
 
     [Fact]
@@ -278,7 +278,7 @@ public class JobTests
         Answer(() => form.Get<ToolStripMenuItem>("setHVSCFolderToolStripMenuItem").PerformClick(), f => ChooseFolder(f, second));
         Assert.Equal(new[] { "MUSICIANS (0)" }, Texts(form.Get<TreeView>("HVSCFolderView").Nodes));
         Assert.Contains("cfg_HvscPath=" + second, File.ReadAllLines(Ini));
-        form.Close();
+        form.Quit();
     }
 
     [Fact]
@@ -300,7 +300,7 @@ public class JobTests
         form.Select("GAMES", "Zork.sid");
         form.Get<ToolStripMenuItem>("GetSavedNode").PerformClick();
         Assert.Equal("Great_Giana_Sisters.sid", form.Get<TreeView>("SidList").SelectedNode.Text);
-        form.Close();
+        form.Quit();
     }
 
     [Fact]
@@ -315,7 +315,7 @@ public class JobTests
         form.Call("ProcessCommandLineRun", @"sidtool://shuffle@MUSICIANS\H\Huelsbeck_Chris\");
         Assert.True(form.Get<CheckBox>("cbShuffleFolder").Checked);
         Assert.True(Logged("sidplay", "Huelsbeck_Chris"));
-        form.Close();
+        form.Quit();
     }
 
     [Fact]
@@ -336,7 +336,9 @@ public class JobTests
         finally
         {
             first.Kill();
-            foreach (var player in Process.GetProcessesByName("sidplay2w")) player.Kill();
+            foreach (var process in Process.GetProcesses())
+                try { if (process.ProcessName.StartsWith("sidplay2w")) process.Kill(); }
+                catch (InvalidOperationException) { }
         }
     }
 
