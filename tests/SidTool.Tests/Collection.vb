@@ -45,6 +45,7 @@ Module Collection
         File.WriteAllText(StartupFile("sidtool.ini"), "<SidTool><HVSCRoot>" & root & "</HVSCRoot>" & extra & "</SidTool>")
         File.Delete(StartupFile("templist.stl"))
         Global.My.MyProject.Forms.Sidtool = Nothing
+        Global.My.MyProject.Forms.frmViceOptions = Nothing
         Dim form = Global.My.MyProject.Forms.Sidtool
         form.Show()
         Return form
@@ -76,8 +77,11 @@ Module Collection
                                    respond(top)
                                End Sub
         timer.Start()
-        click()
-        timer.Stop()
+        Try
+            click()
+        Finally
+            timer.Stop()
+        End Try
         Return seen.ToArray()
     End Function
 

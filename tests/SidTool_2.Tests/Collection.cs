@@ -147,8 +147,8 @@ static class Collection
             answer(top);
         };
         timer.Start();
-        click();
-        timer.Stop();
+        try { click(); }
+        finally { timer.Stop(); }
         return seen;
     }
 }
