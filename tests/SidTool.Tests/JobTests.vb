@@ -3,7 +3,8 @@ Public Class JobTests
     Public Sub StartRestoresSettingsAndBothPlaylistLayouts()
         Dim root = MakeCollection()
         File.WriteAllText(StartupFile("sidtool.ini"), "<SidTool><HVSCRoot>" & root & "</HVSCRoot><LastPlayer>tinysid</LastPlayer><STILenabled>True</STILenabled>" &
-                          "<WinWidth>900</WinWidth><AutoPlayPL>True</AutoPlayPL><PLProps>11#12#13#14#15#16#</PLProps><HoxsPath>/hoxs</HoxsPath></SidTool>")
+                          "<WinWidth>900</WinWidth><AutoPlayPL>True</AutoPlayPL><PLProps>11#12#13#14#15#16#</PLProps><HoxsPath>/hoxs</HoxsPath>" &
+                          "<ViceSoundSync>-soundsync 2</ViceSoundSync><ViceSidSampling>-residsamp 1</ViceSidSampling></SidTool>")
         File.WriteAllText(StartupFile("templist.stl"), "Commando" & vbLf & "Rob Hubbard" & vbLf & "2 / 3" & vbLf & "0:30" & vbLf & "Commando.sid" & vbLf & "MUSICIANS\H\Hubbard_Rob" & vbLf & vbLf &
                           "Rob Hubbard" & vbLf & "Delta" & vbLf & "1 / 1" & vbLf & "MUSICIANS\H\Hubbard_Rob" & vbLf & "Delta.sid" & vbLf & vbLf)
         Global.My.MyProject.Forms.Sidtool = Nothing
@@ -16,6 +17,7 @@ Public Class JobTests
         Assert.Equal(900, form.Width)
         Assert.Equal(16, form.PlayList.Columns(5).Width)
         Assert.Equal("/hoxs", form.HoxsPath)
+        Assert.Equal("-soundsync 2 -residsamp 1", form.ViceOptionString)
         Dim rows = form.PlayList.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))).ToArray()
         Assert.Equal({"Commando|Rob Hubbard|2 / 3|0:30|Commando.sid|MUSICIANS\H\Hubbard_Rob", "Delta|Rob Hubbard|1 / 1||Delta.sid|MUSICIANS\H\Hubbard_Rob"}, rows)
         form.Close()
@@ -87,6 +89,16 @@ Public Class JobTests
         form.cbRandomPlay.Checked = True
         tick()
         Assert.Equal(1, form.SearchResults.Items.Count)
+
+        form.cbRandomPlay.Checked = False
+        form.cbRandomPlayPL.Checked = True
+        form.PlayList.FocusedItem = form.PlayList.Items(0)
+        For Each item As ListViewItem In form.PlayList.Items
+            item.Selected = False
+            item.BackColor = Drawing.SystemColors.Window
+        Next
+        tick()
+        Assert.True(form.PlayList.Items.Cast(Of ListViewItem)().Single(Function(i) i.Selected).BackColor = Drawing.SystemColors.ActiveCaption)
         Answer(Sub() form.Close(), Sub(f) f.DialogResult = DialogResult.No)
     End Sub
 
