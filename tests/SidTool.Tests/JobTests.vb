@@ -152,6 +152,17 @@ Public Class JobTests
         Assert.Equal({"MessageBoxForm"}, Answer(Sub() form.BuildSearchDatabaseToolStripMenuItem.PerformClick(), Sub(f) f.DialogResult = DialogResult.Yes))
         Assert.Contains("Zork.sid", File.ReadAllLines(StartupFile("SearchDB.txt")))
         Assert.Equal({"Delta"}, form.SearchResults.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text.TrimEnd(ChrW(0))))
+
+        form.Search.Text = "Hubbard"
+        form.btnSearch.PerformClick()
+        Assert.Equal(2, form.SearchResults.Items.Count)
+        form.SearchResults.Items(0).Selected = True
+        form.SearchResults.FocusedItem = form.SearchResults.Items(0)
+        form.cbContPlaySR.Checked = True
+        SetField(form, "tickercount", 10000)
+        Handle(form, "Timer_Tick")
+        Assert.True(form.SearchResults.Items(1).Selected)
+        Assert.StartsWith(form.SearchResults.Items(1).SubItems(6).Text, File.ReadAllLines(StartupFile("tools/stub-player.log")).Last().Split("\"c).Last())
         form.Close()
     End Sub
 
