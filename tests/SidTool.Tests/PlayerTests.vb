@@ -2,7 +2,7 @@ Public Class PlayerTests
     Private Shared ReadOnly Log As String = StartupFile("tools/stub-player.log")
 
     <Fact>
-    Public Sub AutoplayStartsSidplay2AtTheChosenPriority()
+    Public Sub AutoplayStopAndStartReachSidplay2AtTheChosenPriority()
         File.Delete(Log)
         Dim form = StartForm(MakeCollection(), "<AutoPlayCL>True</AutoPlayCL>")
         form.sbPriority.SelectedIndex = 2
@@ -10,6 +10,10 @@ Public Class PlayerTests
         SelectTune(form, "Commando.sid")
         Assert.Contains("sidplay2.exe -o2 ", File.ReadAllText(Log))
         Assert.Equal(ProcessPriorityClass.High, Process.GetProcessesByName("sidplay2").Single().PriorityClass)
+        form.btnStopPlaying.PerformClick()
+        Assert.Empty(Process.GetProcessesByName("sidplay2"))
+        form.btnStartPlaying.PerformClick()
+        Assert.NotEmpty(Process.GetProcessesByName("sidplay2"))
         form.Close()
         Assert.Empty(Process.GetProcessesByName("sidplay2"))
     End Sub
