@@ -69,9 +69,9 @@ public class JobTests
         var line = File.ReadAllLines(Log("sidplayfp")).Single();
         Assert.StartsWith("sidplayfp.exe -mn ", line);
         Assert.EndsWith("Great_Giana_Sisters.sid -o1", line);
-        Assert.NotEmpty(Process.GetProcessesByName("sidplayfp.exe").Concat(Process.GetProcessesByName("sidplayfp")));
+        Assert.NotEmpty(Process.GetProcessesByName("sidplayfp"));
         form.Get<Button>("BtnStopPlaying").PerformClick();
-        Assert.Empty(Process.GetProcessesByName("sidplayfp.exe").Concat(Process.GetProcessesByName("sidplayfp")));
+        Assert.Empty(Process.GetProcessesByName("sidplayfp"));
         form.Quit();
     }
 
@@ -336,9 +336,7 @@ public class JobTests
         finally
         {
             first.Kill();
-            foreach (var process in Process.GetProcesses())
-                try { if (process.ProcessName.StartsWith("sidplay2w")) process.Kill(); }
-                catch (InvalidOperationException) { }
+            foreach (var player in Process.GetProcessesByName("sidplay2w")) player.Kill();
         }
     }
 
