@@ -64,8 +64,9 @@ Partial Public Class Sidtool
             List = xmlDoc.GetElementsByTagName("ViceSoundSync")
             If Not IsNothing(List(0)) Then
                 ViceSoundSync = List(0).InnerText
-                ' The option string is sound sync, then a space and sampling. If sync is missing,
-                ' the string starts with a space.
+                ' The option string is sound sync, then a space and sampling, then filters and
+                ' stereo when set, as the VICE options dialog builds it. If sync is missing, the
+                ' string starts with a space.
                 ViceOptionString = ViceSoundSync
             End If
             List = xmlDoc.GetElementsByTagName("ViceSidStereo")
@@ -77,6 +78,8 @@ Partial Public Class Sidtool
                 ViceSidSampling = List(0).InnerText
                 ViceOptionString = ViceOptionString & " " & ViceSidSampling
             End If
+            If ViceSidFilters <> "" Then ViceOptionString &= " " & ViceSidFilters
+            If ViceSidStereo <> "" Then ViceOptionString &= " " & ViceSidStereo
 
             'Window width, height
             List = xmlDoc.GetElementsByTagName("WinWidth")
@@ -90,10 +93,10 @@ Partial Public Class Sidtool
                 Me.Height = List(0).InnerText
             End If
 
-            'Thread Priority
+            'Thread Priority (an older sidtool.ini may hold it empty)
             List = xmlDoc.GetElementsByTagName("ThreadPriority")
-            If Not IsNothing(List(0)) Then
-                sbPriority.SelectedValue = List(0).InnerText
+            If Not IsNothing(List(0)) AndAlso sbPriority.Items.Contains(List(0).InnerText) Then
+                sbPriority.SelectedItem = List(0).InnerText
             Else
                 sbPriority.SelectedIndex = 0
             End If
@@ -603,10 +606,11 @@ Partial Public Class Sidtool
     End Function
 
     ''' <summary>
-    ''' Returns the default False when simple search is off or the folder cannot be read.
+    ''' Returns the default False when the folder cannot be read, or for a search pattern while
+    ''' simple search is off. The random walk's "*.sid" is looked for whatever search is selected.
     ''' </summary>
     Private Function hasFilesSearchedfor(ByVal pattern As String, ByVal tn As TreeNode) As Boolean
-        If rbSimpleSearch.Checked = True Then
+        If rbSimpleSearch.Checked = True Or pattern = "*.sid" Then
             Try
                 Dim dirPath As String = HvscRootPath & "\" & tn.FullPath & "\"
                 Dim DirInfo As New System.IO.DirectoryInfo(dirPath)

@@ -91,6 +91,7 @@ Partial Public Class Sidtool
                     ' record after the first match would also count as a hit.
                     areamatch = False
                 End While
+                SearchDB.Close()
                 searchpattern = "*.sid"
                 Statusbar.Text = "Search complete. Found " & counter & " results"
             Catch ex As System.IO.FileNotFoundException
@@ -348,6 +349,11 @@ Partial Public Class Sidtool
             HVSCFolderView.Nodes.Clear()
             HvscRootPath = directoryinfo.SelectedPath
             BuildComposerList("*") ' Repopulate HVSC view
+            ' The new collection's STIL is read afresh when STIL is on.
+            STILLoaded = False
+            ReDim STILindex(15000)
+            ReDim STILinfo(15000)
+            cbSTILenable_CheckedChanged(Nothing, Nothing)
             ' Persists the new root so it is used on the next start.
             WriteINI()  ' Save new path to ini 
         End If

@@ -34,7 +34,7 @@ Partial Public Class Sidtool
             inifile.WriteLine("<WinWidth>" + Width.ToString + "</WinWidth>")
             inifile.WriteLine("<WinHeight>" + Height.ToString + "</WinHeight>")
             inifile.WriteLine("<WinPos>" + Left.ToString + ":" + Top.ToString + "</WinPos>")
-            inifile.WriteLine("<ThreadPriority>" + sbPriority.SelectedText.ToString() + "</ThreadPriority>")
+            inifile.WriteLine("<ThreadPriority>" + sbPriority.Text + "</ThreadPriority>")
             inifile.WriteLine("<AutoPlayCL>" + cbAutoPlayCL.Checked.ToString + "</AutoPlayCL>")
             inifile.WriteLine("<AutoPlayPL>" + cbAutoPlayPL.Checked.ToString + "</AutoPlayPL>")
             ' When no node is selected, SelectedNode is Nothing and the throw skips both

@@ -87,6 +87,8 @@ Partial Public Class Sidtool
                 HVSCFolderView.Nodes(itemcount).BackColor = SystemColors.Window
                 ClearSelectedNodes(HVSCFolderView.Nodes(itemcount))
             Next
+            ' Without a selection, Clear selects no next tune to load from the new folder.
+            SidList.SelectedNode = Nothing
             SidList.Nodes.Clear()
         Catch ex As Exception
             MessageBox.Show("2-->" & vbLf & vbCr & ex.ToString)
@@ -221,7 +223,7 @@ Partial Public Class Sidtool
     Private Sub Me_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.Control And e.KeyCode = Keys.C Then
             ' Copies the current tune as a STIL-style path.
-            System.Windows.Forms.Clipboard.SetText("/" & currentComposerNode.Replace("\", "/") & "/" & currentSidNode)
+            System.Windows.Forms.Clipboard.SetText(("/" & currentComposerNode.Replace("\", "/") & "/" & currentSidNode).Replace("//", "/"))
         End If
     End Sub
 
@@ -418,6 +420,7 @@ Partial Public Class Sidtool
                         UpdateDisplay()
                         If Sid.PlaytimeinSecs > sidminplaytime Then PlaytimeOK = True
                     Loop Until Sid.PlaytimeinSecs > sidminplaytime Or SIDStartsong.Text = SIDSubsongs.Text
+                    If PlaytimeOK Then Sid.StartPlaying()
                 End If
                 If Not PlaytimeOK Then
                     Do
@@ -558,15 +561,16 @@ Partial Public Class Sidtool
     ''' <summary>
     ''' Walks the folder tree depth first: first child, else next sibling, else the parent's next
     ''' sibling. Setting HVSCFolderView.SelectedNode runs HVSCFolderView_AfterSelect, which refills
-    ''' SidList.
+    ''' SidList. Climbing back up passes intoSubfolders False, so the parent's own subfolders are
+    ''' not walked again.
     ''' </summary>
-    Private Sub nextSid(ByVal node As TreeNode)
-        If Not IsNothing(node.FirstNode) Then
+    Private Sub nextSid(ByVal node As TreeNode, Optional ByVal intoSubfolders As Boolean = True)
+        If intoSubfolders AndAlso Not IsNothing(node.FirstNode) Then
             ' List Directories, if none, List Files 
             HVSCFolderView.SelectedNode = node.FirstNode
-            ' SidList always holds the dummy after a successful read. A count of 0 means only that
-            ' reading the folder failed.
-            If SidList.GetNodeCount(False) <> 0 Then
+            ' SidList holds the dummy after a successful read, so a folder without tunes (or one
+            ' that could not be read) has fewer than two nodes and the walk goes on from it.
+            If SidList.GetNodeCount(False) > 1 Then
                 SidList.SelectedNode = SidList.Nodes(0)
             Else
                 nextSid(HVSCFolderView.SelectedNode)
@@ -576,16 +580,16 @@ Partial Public Class Sidtool
                 If Not IsNothing(node.NextNode) Then
                     ' List Files, if none, List Directories of next node 
                     HVSCFolderView.SelectedNode = node.NextNode
-                    If SidList.GetNodeCount(False) <> 0 Then
+                    If SidList.GetNodeCount(False) > 1 Then
                         SidList.SelectedNode = SidList.Nodes(0)
                     Else
                         nextSid(HVSCFolderView.SelectedNode)
                     End If
                 Else
-                    ' At a top-level node Parent is Nothing. If the parent has no next sibling,
-                    ' the recursive call throws at node.FirstNode. Both NullReferenceExceptions
-                    ' land below and are treated as the end of the archive.
-                    nextSid(HVSCFolderView.SelectedNode.Parent.NextNode)
+                    ' Climbs to the parent, whose next sibling is the next folder of the tree. Past
+                    ' a top-level node Parent is Nothing: the NullReferenceException below is the
+                    ' end of the archive.
+                    nextSid(node.Parent, False)
                 End If
 
             Catch ex As NullReferenceException

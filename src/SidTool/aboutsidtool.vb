@@ -7,13 +7,9 @@ Public Class aboutsidtool
 
     Private lvwColumnSorter As ListViewColumnSorter
 
-    ''' <summary>
-    ''' Dispose closes the window and frees its controls. A disposed form cannot be shown again, so
-    ''' each showing needs a new instance.
-    ''' </summary>
     Private Sub btnAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAbout.Click
         ' Allow user to return to the main screen
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     ''' <summary>

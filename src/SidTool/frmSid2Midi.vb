@@ -63,7 +63,7 @@ Public Class frmSid2Midi
         My.Forms.Sidtool.sid2midioptions = sid2midiopts 'Send to main form
 
         ' Closes the dialog once the options have been handed over.
-        Dispose()
+        Close()
     End Sub
 
     Private Sub ptnCustomValue_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ptnCustomValue.TextChanged

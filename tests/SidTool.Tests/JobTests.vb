@@ -4,7 +4,8 @@ Public Class JobTests
         Dim root = MakeCollection()
         File.WriteAllText(StartupFile("sidtool.ini"), "<SidTool><HVSCRoot>" & root & "</HVSCRoot><LastPlayer>tinysid</LastPlayer><STILenabled>True</STILenabled>" &
                           "<WinWidth>900</WinWidth><AutoPlayPL>True</AutoPlayPL><PLProps>11#12#13#14#15#16#</PLProps><HoxsPath>/hoxs</HoxsPath>" &
-                          "<ViceSoundSync>-soundsync 2</ViceSoundSync><ViceSidSampling>-residsamp 1</ViceSidSampling></SidTool>")
+                          "<ViceSoundSync>-soundsync 2</ViceSoundSync><ViceSidSampling>-residsamp 1</ViceSidSampling>" &
+                          "<ViceSidFilters>-sidfilters</ViceSidFilters><ViceSidStereo>-sidstereo</ViceSidStereo><ThreadPriority>High</ThreadPriority></SidTool>")
         File.WriteAllText(StartupFile("templist.stl"), "Commando" & vbLf & "Rob Hubbard" & vbLf & "2 / 3" & vbLf & "0:30" & vbLf & "Commando.sid" & vbLf & "MUSICIANS\H\Hubbard_Rob" & vbLf & vbLf &
                           "Rob Hubbard" & vbLf & "Delta" & vbLf & "1 / 1" & vbLf & "MUSICIANS\H\Hubbard_Rob" & vbLf & "Delta.sid" & vbLf & vbLf)
         Global.My.MyProject.Forms.Sidtool = Nothing
@@ -17,7 +18,8 @@ Public Class JobTests
         Assert.Equal(900, form.Width)
         Assert.Equal(16, form.PlayList.Columns(5).Width)
         Assert.Equal("/hoxs", form.HoxsPath)
-        Assert.Equal("-soundsync 2 -residsamp 1", form.ViceOptionString)
+        Assert.Equal("-soundsync 2 -residsamp 1 -sidfilters -sidstereo", form.ViceOptionString)
+        Assert.Equal("High", form.sbPriority.SelectedItem)
         Dim rows = form.PlayList.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))).ToArray()
         Assert.Equal({"Commando|Rob Hubbard|2 / 3|0:30|Commando.sid|MUSICIANS\H\Hubbard_Rob", "Delta|Rob Hubbard|1 / 1||Delta.sid|MUSICIANS\H\Hubbard_Rob"}, rows)
         form.Close()
@@ -29,6 +31,9 @@ Public Class JobTests
         SelectFolder(form, "MUSICIANS", "H", "Hubbard_Rob")
         Assert.Equal({"Commando.sid", "Delta.sid", "zzzz"}, form.SidList.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
         Assert.StartsWith("COMMENT: Folder note.", form.txtSTIL.Text)
+        SelectTune(form, "Commando.sid")
+        Assert.Empty(Answer(Sub() SelectFolder(form, "GAMES"), Sub(f) f.Close()))
+        Assert.Equal({"Zork.sid", "zzzz"}, form.SidList.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
         form.Close()
     End Sub
 
@@ -62,7 +67,10 @@ Public Class JobTests
 
     <Fact>
     Public Sub TimerMovesOnInEachPlayMode()
-        Dim form = StartForm(MakeCollection(), "<AutoPlayCL>True</AutoPlayCL><AutoPlayPL>True</AutoPlayPL>")
+        Dim root = MakeCollection()
+        WriteSid(root & "/MUSICIANS/H/Hubbard_Rob/Extras/Bonus.sid", "PSID", "Bonus", "Rob Hubbard", "1986", 1, 1, 0)
+        WriteSid(root & "/MUSICIANS/H/Hughes_Ann/Zap.sid", "PSID", "Zap", "Ann Hughes", "1986", 1, 1, 0)
+        Dim form = StartForm(root, "<AutoPlayCL>True</AutoPlayCL><AutoPlayPL>True</AutoPlayPL>")
         Dim tick = Sub()
                        SetField(form, "tickercount", 10000)
                        Handle(form, "Timer_Tick")
@@ -78,15 +86,25 @@ Public Class JobTests
         Assert.Equal("Delta.sid", form.SidList.SelectedNode.Text)
         form.AddtoPlayList.PerformClick()
         form.cbContPlay.Checked = True
+        tick()
+        Assert.Equal("Extras", form.HVSCFolderView.SelectedNode.Text)
+        tick()
+        Assert.Equal("Zap.sid", form.SidList.SelectedNode.Text)
         Assert.Equal({"MessageBoxForm"}, Answer(tick, Sub(f) f.Close()))
 
         form.PlayList.FocusedItem = form.PlayList.Items(0)
+        form.cbContPlay.Checked = False
         form.cbContPlayPL.Checked = True
         tick()
         Assert.StartsWith("Delta", form.SidTitle.Text)
 
         form.cbContPlayPL.Checked = False
+        SelectFolder(form, "MUSICIANS", "H", "Hubbard_Rob")
+        SelectTune(form, "Commando.sid")
+        form.rbAdvancedSearch.Checked = True
         form.cbRandomPlay.Checked = True
+        tick()
+        Assert.Contains("sidplay2.exe -o3 ", File.ReadAllLines(StartupFile("tools/stub-player.log")).Last())
         tick()
         Assert.Equal(1, form.SearchResults.Items.Count)
 
@@ -163,6 +181,8 @@ Public Class JobTests
         Handle(form, "Timer_Tick")
         Assert.True(form.SearchResults.Items(1).Selected)
         Assert.StartsWith(form.SearchResults.Items(1).SubItems(6).Text, File.ReadAllLines(StartupFile("tools/stub-player.log")).Last().Split("\"c).Last())
+        Answer(Sub() form.BuildSearchDatabaseToolStripMenuItem.PerformClick(), Sub(f) f.DialogResult = DialogResult.Yes)
+        Assert.Equal(2, form.SearchResults.Items.Count)
         form.Close()
     End Sub
 
@@ -197,6 +217,13 @@ Public Class JobTests
         Dim form = StartForm(MakeCollection(), "<AutoPlayCL>False</AutoPlayCL>")
         SelectFolder(form, "MUSICIANS", "H", "Hubbard_Rob")
         SelectTune(form, "Commando.sid")
+        Handle(form, "Me_KeyPress", New KeyEventArgs(Keys.Control Or Keys.C))
+        Assert.Equal("/MUSICIANS/H/Hubbard_Rob/Commando.sid", Clipboard.GetText())
+        form.rbSTILSearch.Checked = True
+        form.Search.Text = "tune note"
+        form.btnSearch.PerformClick()
+        form.SearchResults.Items(0).Selected = True
+        Clipboard.Clear()
         Handle(form, "Me_KeyPress", New KeyEventArgs(Keys.Control Or Keys.C))
         Assert.Equal("/MUSICIANS/H/Hubbard_Rob/Commando.sid", Clipboard.GetText())
         form.Close()
@@ -236,13 +263,17 @@ Public Class JobTests
     Public Sub HvscAndHoxs64FoldersAreAskedForAndSaved()
         Dim first = MakeCollection(), second = MakeCollection()
         Directory.Delete(second & "/GAMES", True)
+        File.WriteAllText(second & "/DOCUMENTS/STIL.txt", "/MUSICIANS/H/Hubbard_Rob/" & vbLf & "COMMENT: Second note." & vbLf & vbLf)
         File.Delete(StartupFile("sidtool.ini"))
         Global.My.MyProject.Forms.Sidtool = Nothing
         Dim form = Global.My.MyProject.Forms.Sidtool
         Assert.Equal({"DialogForm"}, Answer(Sub() form.Show(), Sub(f) ChooseFolder(f, first)))
         Assert.Equal({"GAMES", "MUSICIANS"}, form.HVSCFolderView.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+        form.cbEnableSTIL.Checked = True
         Answer(Sub() form.SetHVSCPathToolStripMenuItem.PerformClick(), Sub(f) ChooseFolder(f, second))
         Assert.Equal({"MUSICIANS"}, form.HVSCFolderView.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+        SelectFolder(form, "MUSICIANS", "H", "Hubbard_Rob")
+        Assert.StartsWith("COMMENT: Second note.", form.txtSTIL.Text)
         Assert.Contains("<HVSCRoot>" & second & "</HVSCRoot>", File.ReadAllText(StartupFile("sidtool.ini")))
         Answer(Sub() form.SetHoxs64PathToolStripMenuItem.PerformClick(), Sub(f) ChooseFolder(f, first))
         Assert.Contains("<HoxsPath>" & first & "</HoxsPath>", File.ReadAllText(StartupFile("sidtool.ini")))
