@@ -225,6 +225,7 @@ namespace SidTool_2
             // both selections.
             string savednode = sCurrentComposerNode + "#" + sCurrentSidNode;
             this.options.SavedNode = savednode;
+            frmOptions.SaveConfig(this.options);
         }
 
         private void GetSavedNode_Click(object sender, EventArgs e)

@@ -45,6 +45,12 @@ namespace SidTool_2
         {
             options = frmOptions.GetOptions();
             if (string.IsNullOrEmpty(sHvscPath)) SetHVSCFolder(true);
+            // Cancelled on first start: there is no collection to show.
+            if (string.IsNullOrEmpty(sHvscPath))
+            {
+                Close();
+                return;
+            }
             BuildComposerList();
             dicSTILDetails = new SidTune(sHvscPath).GetSTILDetails();
             ReadSidDB();
@@ -83,7 +89,14 @@ namespace SidTool_2
                 return;
             }
             File.Delete(sRequest);
-            ProcessCommandLineRun(args[1]);
+            try
+            {
+                ProcessCommandLineRun(args[1]);
+            }
+            catch (Exception)
+            {
+                UiTools.ShowErrorBox("An error occured trying to play sidtool:// link");
+            }
         }
 
         /// <summary>
@@ -123,7 +136,12 @@ namespace SidTool_2
                 options.HvscPath = fbd.SelectedPath;
                 frmOptions.SaveConfig(options);
             }
-            if (!bStartup) BuildComposerList();
+            if (bStartup) return;
+            // The new collection's song lengths and STIL are read afresh.
+            SidTune.dicPlaytimes = null;
+            SidTune.dicSTILInfo = null;
+            BuildComposerList();
+            dicSTILDetails = new SidTune(sHvscPath).GetSTILDetails();
         }
 
         private void BuildComposerList()

@@ -202,6 +202,8 @@ namespace SidTool_2
             {
                 var count = SidList.GetNodeCount(false);
                 var rand = new Random();
+                // Without a selection, drawing the tune already selected still raises AfterSelect.
+                SidList.SelectedNode = null;
                 // With an empty list, Next(0) returns 0 and Nodes[0] throws; the catch turns that
                 // into the message.
                 SidList.SelectedNode = SidList.Nodes[rand.Next(count)];
@@ -505,7 +507,8 @@ namespace SidTool_2
                             SidList.SelectedNode = SidList.Nodes[SidList.GetNodeCount(false) - 1];
                         }
 
-                        if (HVSCFolderView.SelectedNode == null)
+                        // A folder reached that holds no tunes: go down to its last subfolder.
+                        if (SidList.GetNodeCount(false) == 0)
                             HVSCFolderView.SelectedNode =
                                 HVSCFolderView.SelectedNode.LastNode.LastNode ?? HVSCFolderView.SelectedNode.LastNode;
                     }
@@ -578,6 +581,9 @@ namespace SidTool_2
                     sPlayer2use);
 
                 sidDetails = Sid.GetSidDetails();
+                // Column 2's first token is the row's subtune, as PlayList_SelectedIndexChanged reads it.
+                Sid.iCurrentSong = Convert.ToInt32(PlayList.FocusedItem.SubItems[2].Text.Split(' ')[0]);
+                iCurrentSong = Sid.iCurrentSong;
 
                 StartSid();
 

@@ -92,7 +92,7 @@ namespace SidTool_2
                     if (opts.WindowStyle != "Hidden")
                     {
                         ProcessStartInfo startInfo5 = process.StartInfo;
-                        startInfo5.Arguments += "+confirmexit ";
+                        startInfo5.Arguments += " +confirmexit ";
                     }
                     ProcessStartInfo startInfo6 = process.StartInfo;
                     startInfo6.Arguments = startInfo6.Arguments + " \"" + Fullpath + "\"";
@@ -116,7 +116,7 @@ namespace SidTool_2
                     if (opts.WindowStyle != "Hidden")
                     {
                         ProcessStartInfo startInfo9 = process.StartInfo;
-                        startInfo9.Arguments += "+confirmonexit ";
+                        startInfo9.Arguments += " +confirmonexit ";
                     }
                     ProcessStartInfo startInfo10 = process.StartInfo;
                     startInfo10.Arguments = startInfo10.Arguments + " \"" + Fullpath + "\"";

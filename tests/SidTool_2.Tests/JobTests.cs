@@ -23,6 +23,9 @@ public class JobTests
     {
         var root = MakeCollection();
         File.WriteAllText(Ini, "cfg_AutoStartSidEmu=No\n");
+        var cancelled = new MainForm();
+        Assert.Equal(new[] { "DialogForm" }, Answer(cancelled.Show, f => f.DialogResult = DialogResult.Cancel));
+        Assert.True(cancelled.IsDisposed);
         var form = new MainForm();
         Assert.Equal(new[] { "DialogForm" }, Answer(form.Show, f => ChooseFolder(f, root)));
         Assert.Equal(new[] { "GAMES (1)", "MUSICIANS (0)" }, Texts(form.Get<TreeView>("HVSCFolderView").Nodes));
@@ -118,12 +121,12 @@ public class JobTests
     public void ShuffleFolderCollectionAndPlaylist()
     {
         var form = StartForm(MakeCollection(), "cfg_AutoStartSidEmu=Yes\n");
-        form.Select("MUSICIANS", "H", "Huelsbeck_Chris", "Shades.sid");
+        form.Select("GAMES", "Zork.sid");
         var list = form.Get<TreeView>("SidList");
-        list.SelectedNode = null;
         form.Get<CheckBox>("cbShuffleFolder").Checked = true;
+        // The folder's one tune is drawn again, and plays again.
         form.Get<Button>("BtnNextSid").PerformClick();
-        Assert.NotNull(list.SelectedNode);
+        Assert.True(form.Get<bool>("bIsPlaying"));
         form.Get<CheckBox>("cbShuffleAll").Checked = true;
         form.Get<Button>("BtnNextSid").PerformClick();
         Assert.EndsWith(".sid", list.SelectedNode.Text);
@@ -142,6 +145,8 @@ public class JobTests
         var form = StartForm(root);
         var playlist = form.Get<ListView>("PlayList");
         form.Select("MUSICIANS", "H", "Huelsbeck_Chris", "Great_Giana_Sisters.sid");
+        form.Get<Button>("BtnNextSubtune").PerformClick();
+        form.Get<Button>("BtnNextSubtune").PerformClick();
         form.Get<Button>("BtnAddToPlayList").PerformClick();
         form.Select("MUSICIANS", "H", "Huelsbeck_Chris", "Shades.sid");
         form.Get<Button>("BtnAddToPlayList").PerformClick();
@@ -166,10 +171,12 @@ public class JobTests
         Answer(() => form.Get<Button>("BtnPlayListLoad").PerformClick(), f => ChooseFile(f, saved + ".stl"));
         Assert.Equal(new[] { "Shades.sid", "Great_Giana_Sisters.sid" }, Column(playlist, 4));
         Assert.Contains("cfg_Playlist=" + saved + ".stl", File.ReadAllLines(Ini));
-        playlist.FocusedItem = playlist.Items[1];
+        playlist.FocusedItem = playlist.Items[0];
         form.Call("PlayList_SelectedIndexChanged", playlist, EventArgs.Empty);
+        Assert.True(Logged("sidplay", "Shades.sid"));
+        form.Get<Button>("BtnNextSid").PerformClick();
         Assert.StartsWith("Great Giana Sisters", form.Get<TextBox>("lblSidTitle").Text);
-        Assert.True(Logged("sidplay", "Great_Giana_Sisters.sid"));
+        Assert.True(Logged("sidplay", " -o3 "));
         form.Get<ToolStripMenuItem>("PlayShowInHvscMenuItem").PerformClick();
         Assert.Equal("Great_Giana_Sisters.sid", form.Get<TreeView>("SidList").SelectedNode.Text);
         form.Quit();
@@ -274,10 +281,16 @@ public class JobTests
     {
         var second = MakeCollection();
         Directory.Delete(second + "/GAMES", true);
+        var md5 = File.ReadAllLines(second + "/DOCUMENTS/Songlengths.md5")[2].Split('=')[0];
+        File.WriteAllText(second + "/DOCUMENTS/Songlengths.md5", "[Database]\n;\n" + md5 + "=4:44\n");
+        File.WriteAllText(second + "/DOCUMENTS/STIL.txt", "/MUSICIANS/H/Huelsbeck_Chris/Great_Giana_Sisters.sid\nCOMMENT: Second note.\n\n");
         var form = StartForm(MakeCollection());
         Answer(() => form.Get<ToolStripMenuItem>("setHVSCFolderToolStripMenuItem").PerformClick(), f => ChooseFolder(f, second));
         Assert.Equal(new[] { "MUSICIANS (0)" }, Texts(form.Get<TreeView>("HVSCFolderView").Nodes));
         Assert.Contains("cfg_HvscPath=" + second, File.ReadAllLines(Ini));
+        form.Select("MUSICIANS", "H", "Huelsbeck_Chris", "Great_Giana_Sisters.sid");
+        Assert.Contains("4:44", form.Get<TextBox>("lblSidSongLength").Text);
+        Assert.Contains("Second note.", form.Get<RichTextBox>("lblSTILInfo").Text);
         form.Quit();
     }
 
@@ -297,6 +310,7 @@ public class JobTests
         form.Get<ToolStripMenuItem>("CopyFileHashMenuItem").PerformClick();
         Assert.Matches("^[0-9a-f]{32}$", Clipboard.GetText());
         form.Get<ToolStripMenuItem>("SetSavedNode").PerformClick();
+        Assert.Contains(@"cfg_SavedNode=MUSICIANS\H\Huelsbeck_Chris#Great_Giana_Sisters.sid", File.ReadAllLines(Ini));
         form.Select("GAMES", "Zork.sid");
         form.Get<ToolStripMenuItem>("GetSavedNode").PerformClick();
         Assert.Equal("Great_Giana_Sisters.sid", form.Get<TreeView>("SidList").SelectedNode.Text);
@@ -325,6 +339,10 @@ public class JobTests
         File.WriteAllText(Ini, "cfg_HvscPath=" + root + "\ncfg_AutoStartSidEmu=No\n");
         File.Delete(Log("sidplay"));
         Process Start(string link) => Process.Start(new ProcessStartInfo("mono", "SidTool_2.exe \"" + link + "\"") { UseShellExecute = false, WorkingDirectory = Application.StartupPath });
+        // A link to no folder of the collection gives an error box, and the program stays open.
+        var bad = Start(@"sidtool://play#1@NOWHERE\X.sid");
+        Assert.False(bad.WaitForExit(6000));
+        bad.Kill();
         var first = Start(@"sidtool://play#3@MUSICIANS\H\Huelsbeck_Chris\Great_Giana_Sisters.sid");
         try
         {

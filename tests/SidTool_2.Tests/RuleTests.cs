@@ -70,13 +70,16 @@ public class RuleTests
         }
         Assert.Equal("sidplay/sidplay2w.exe  -o2 \"" + tune + "\"", Run("sidplay2", tune));
         Assert.Equal("sidplayfp/sidplayfp.exe  -mn -vp  \"" + tune + "\" -o2", Run("sidplayfp", tune));
-        Assert.Equal("WinVice/bin/vsid.exe  -tune 2 -sidenginemodel 257  -pal +confirmonexit  \"" + tune + "\"", Run("vsid", tune));
-        Assert.Equal("WinVice-Legacy/bin/vsid.exe  -tune 2 -sidenginemodel 257  -pal +confirmexit  \"" + tune + "\"", Run("vsid_legacy", tune));
+        Assert.Equal("WinVice/bin/vsid.exe  -tune 2 -sidenginemodel 257  -pal  +confirmonexit  \"" + tune + "\"", Run("vsid", tune));
+        Assert.Equal("WinVice-Legacy/bin/vsid.exe  -tune 2 -sidenginemodel 257  -pal  +confirmexit  \"" + tune + "\"", Run("vsid_legacy", tune));
+        options.ForceSidModel = options.ForceSidSpeed = false;
+        Assert.Equal("WinVice/bin/vsid.exe  -tune 2 +confirmonexit  \"" + tune + "\"", Run("vsid", tune));
+        Assert.Equal("WinVice-Legacy/bin/vsid.exe  -tune 2 +confirmexit  \"" + tune + "\"", Run("vsid_legacy", tune));
         var threeSid = tune.Replace("Zork.sid", "Zork_3SID.sid");
         File.Copy(tune, threeSid);
         Assert.StartsWith("WinVice-Legacy/bin/vsid.exe ", Run("sidplay2", threeSid));
         options.WindowStyle = "Hidden";
-        options.ForceSidModel = false;
+        options.ForceSidSpeed = true;
         Assert.Equal("WinVice/bin/vsid.exe  -tune 2 -pal  \"" + tune + "\"", Run("vsid", tune));
     }
 
@@ -97,14 +100,26 @@ public class RuleTests
     }
 
     [Fact]
-    public void NextSidGoesDownIntoTheFirstFolderWithTunes()
+    public void NextSidGoesDownIntoTheFirstFolderWithTunesAndPrevSidIntoTheLast()
     {
-        var form = StartForm(MakeCollection());
+        var root = MakeCollection();
+        WriteSid(root + "/MUSICIANS/D/Daglish_Ben/Trap.sid", "Trap", "Ben Daglish", 1);
+        WriteSid(root + "/MUSICIANS/D/Daglish_Ben/Zoids.sid", "Zoids", "Ben Daglish", 1);
+        var form = StartForm(root);
         var tree = form.Get<TreeView>("HVSCFolderView");
+        var list = form.Get<TreeView>("SidList");
         tree.SelectedNode = Find(Find(tree.Nodes, "MUSICIANS (0)").Nodes, "H (0)");
         form.Get<Button>("BtnNextSid").PerformClick();
         Assert.Equal("Huelsbeck_Chris (2)", tree.SelectedNode.Text);
-        Assert.NotNull(form.Get<TreeView>("SidList").SelectedNode);
+        Assert.NotNull(list.SelectedNode);
+        // The letter folders come in the order the disk lists them: Prev from the first tune of
+        // the second one goes to the last tune of the first one.
+        var letters = Find(tree.Nodes, "MUSICIANS (0)").Nodes;
+        tree.SelectedNode = letters[1].FirstNode;
+        list.SelectedNode = list.Nodes[0];
+        form.Get<Button>("BtnPrevSid").PerformClick();
+        Assert.Equal(letters[0].LastNode, tree.SelectedNode);
+        Assert.Equal(list.Nodes[list.Nodes.Count - 1], list.SelectedNode);
         form.Quit();
     }
 }
