@@ -244,20 +244,17 @@ Partial Public Class Sidtool
 
         If Me.PlayList.SelectedItems.Count > 0 Then
             Dim Index As Integer
-            Dim temp1, temp2 As ListViewItem
+            Dim temp1 As ListViewItem
 
             PlayList.BeginUpdate()
 
             Index = PlayList.SelectedItems(0).Index
             If Index >= 1 Then
-                ' Clones are assigned because a ListViewItem cannot sit at two positions or in two
-                ' lists at once. Only the first selected item moves, and the top item stays where
-                ' it is.
-                temp1 = PlayList.Items(Index - 1).Clone()
-                temp2 = PlayList.Items(Index).Clone()
-
-                PlayList.Items(Index - 1) = temp2.Clone()
-                PlayList.Items(Index) = temp1.Clone()
+                ' The row above is moved below the selected one. Only the first selected item
+                ' moves, and the top item stays where it is.
+                temp1 = PlayList.Items(Index - 1)
+                PlayList.Items.RemoveAt(Index - 1)
+                PlayList.Items.Insert(Index, temp1)
                 PlayList.Items(Index - 1).Selected = True
 
                 PlayListChanged = True
@@ -273,19 +270,18 @@ Partial Public Class Sidtool
 
         If Me.PlayList.SelectedItems.Count > 0 Then
             Dim Index As Integer
-            Dim temp1, temp2 As ListViewItem
+            Dim temp1 As ListViewItem
 
             PlayList.BeginUpdate()
 
             Index = PlayList.SelectedItems(0).Index
             Try
                 If Index < PlayList.Items.Count Then
-                    ' The row below is cloned and swapped in the same way as moving up.
-                    temp1 = PlayList.Items(Index + 1).Clone()
-                    temp2 = PlayList.Items(Index).Clone()
-
-                    PlayList.Items(Index + 1) = temp2.Clone()
-                    PlayList.Items(Index) = temp1.Clone()
+                    ' The row below is moved above the selected one. On the last item,
+                    ' Items(Index + 1) throws before anything changes.
+                    temp1 = PlayList.Items(Index + 1)
+                    PlayList.Items.RemoveAt(Index + 1)
+                    PlayList.Items.Insert(Index, temp1)
                     PlayList.Items(Index + 1).Selected = True
 
                     PlayListChanged = True

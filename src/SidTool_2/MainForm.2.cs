@@ -342,7 +342,7 @@ public partial class MainForm
 	private void BtnDownPlayList_Click(object sender, EventArgs e)
 	{
 		if (PlayList.SelectedItems.Count <= 0) return;
-		// Replacing and reselecting items raises selection events, so bSkipAutostart is held for
+		// Moving and reselecting items raises selection events, so bSkipAutostart is held for
 		// their duration.
 		bSkipAutostart = true;
 		PlayList.BeginUpdate();
@@ -352,12 +352,10 @@ public partial class MainForm
 			if (index < PlayList.Items.Count)
 			{
 				// On the last item, Items[index + 1] throws and the empty catch leaves the list
-				// unchanged.
-				var swap = (ListViewItem)PlayList.Items[index + 1].Clone();
-				var current = (ListViewItem)PlayList.Items[index].Clone();
-
-				PlayList.Items[index + 1] = (ListViewItem)current.Clone();
-				PlayList.Items[index] = (ListViewItem)swap.Clone();
+				// unchanged. Otherwise the row below is moved above the selected one.
+				var swap = PlayList.Items[index + 1];
+				PlayList.Items.RemoveAt(index + 1);
+				PlayList.Items.Insert(index, swap);
 				PlayList.Items[index + 1].Selected = true;
 				bPlayListChanged = true;
 			}
@@ -379,11 +377,9 @@ public partial class MainForm
 
 		if (index >= 1)
 		{
-			var swap = (ListViewItem)PlayList.Items[index - 1].Clone();
-			var current = (ListViewItem)PlayList.Items[index].Clone();
-
-			PlayList.Items[index - 1] = (ListViewItem)current.Clone();
-			PlayList.Items[index] = (ListViewItem)swap.Clone();
+			var swap = PlayList.Items[index - 1];
+			PlayList.Items.RemoveAt(index - 1);
+			PlayList.Items.Insert(index, swap);
 			PlayList.Items[index - 1].Selected = true;
 			bPlayListChanged = true;
 		}

@@ -136,6 +136,8 @@ Public Class JobTests
         form.PlayList.Items(0).Selected = True
         form.btnPlayOrderDown.PerformClick()
         Assert.Equal({"Commando.sid", "Delta.sid"}, templist())
+        ' Moved rows lay out (and draw) their later columns on their own line.
+        Assert.All(form.PlayList.Items.Cast(Of ListViewItem)(), Sub(i) Assert.Equal(i.Bounds.Y, i.SubItems(4).Bounds.Y))
         Handle(form, "PlayList_ColumnClick", New ColumnClickEventArgs(4))
         Handle(form, "PlayList_ColumnClick", New ColumnClickEventArgs(4))
         Assert.Equal({"Delta", "Commando"}, form.PlayList.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text.TrimEnd(ChrW(0))))

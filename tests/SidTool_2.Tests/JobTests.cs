@@ -155,6 +155,8 @@ public class JobTests
         Assert.Equal(new[] { "Shades.sid", "Great_Giana_Sisters.sid" }, Column(playlist, 4));
         form.Get<Button>("BtnDownPlayList").PerformClick();
         Assert.Equal(new[] { "Great_Giana_Sisters.sid", "Shades.sid" }, Column(playlist, 4));
+        // Moved rows lay out (and draw) their later columns on their own line.
+        Assert.All(playlist.Items.Cast<ListViewItem>(), i => Assert.Equal(i.Bounds.Y, i.SubItems[4].Bounds.Y));
         form.Call("PlayList_ColumnClick", playlist, new ColumnClickEventArgs(4));
         form.Call("PlayList_ColumnClick", playlist, new ColumnClickEventArgs(4));
         Assert.Equal(new[] { "Shades.sid", "Great_Giana_Sisters.sid" }, Column(playlist, 4));
