@@ -508,11 +508,10 @@ Partial Public Class Sidtool
         If hasSubnodes(tn) Then
             anzahl = tn.GetNodeCount(False)
             Randomize()
-            ' j falls in 0 to count-1. Only an odd j descends into that child; an even j falls
-            ' through to this folder. Example: with 4 children, j = 1 or 3 descends and j = 0 or 2
-            ' stays here.
+            ' j falls in 0 to count-1 and picks the child. A second draw decides: 1 descends into
+            ' that child, 0 falls through to this folder.
             j = Int(Rnd() * anzahl)
-            i = j Mod 2
+            i = Int(Rnd() * 2)
             If i = 1 Then
                 fooNode = getrandomDir(tn.Nodes(j))
                 If Not IsNothing(fooNode) Then

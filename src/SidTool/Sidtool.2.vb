@@ -123,8 +123,8 @@ Partial Public Class Sidtool
                 cbEnableSTIL.Checked = True
             End If
 
-            ' Any exception ends the whole scan, including one from a slot the loader never
-            ' filled. Results added so far stay in the list.
+            ' Any exception ends the whole scan. Results added so far stay in the list. Slots without
+            ' text (an entry with no lines, or past the last entry) are passed over.
             Try
                 searchpattern = Search.Text
                 ReDim srch(10)
@@ -132,7 +132,7 @@ Partial Public Class Sidtool
                 ' Slot 0 is never filled, because the loader starts counting at 1.
                 Dim lastIndex As Integer = STILindex.GetUpperBound(0)
                 For i As Integer = 1 To lastIndex
-                    If STILinfo(i).ToLower().Contains(searchpattern.ToLower()) = True Then
+                    If Not IsNothing(STILinfo(i)) AndAlso STILinfo(i).ToLower().Contains(searchpattern.ToLower()) = True Then
                         area = True
                     End If
                     If area = True Then
@@ -174,7 +174,10 @@ Partial Public Class Sidtool
         ' Pruning removes every node whose fore colour is white, working one level at a time, four
         ' levels deep. Each level is recounted after the level above it has been pruned.
         If rebuildComposers = True Then
-            ' The tune list is cleared because its composer node may be pruned below.
+            ' The tune list is cleared because its composer node may be pruned below. The folder
+            ' selection goes with it, so selecting that folder again (by hand or by random play)
+            ' lists its tunes anew.
+            HVSCFolderView.SelectedNode = Nothing
             SidList.Nodes.Clear()
             Dim numTopNodes As Integer = 0
             numTopNodes = HVSCFolderView.GetNodeCount(False)
@@ -315,10 +318,13 @@ Partial Public Class Sidtool
     Private Sub ToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Sid2Midi.Click
         Dim sid2midi As FileInfo
         sid2midi = New FileInfo(System.Windows.Forms.Application.StartupPath + "\tools\sid2midi.exe")
+        ' A selection that loaded no tune leaves nothing to convert.
+        If IsNothing(Sid) Then Exit Sub
         ' The converter must exist before the options dialog is shown.
         If sid2midi.Exists Then
-            frmSid2Midi.ShowDialog()
-            ' Exports the current Sid with whatever sid2midioptions holds once the dialog closes.
+            ' Closing the dialog without Make Midi exports nothing.
+            If frmSid2Midi.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
+            ' Exports the current Sid with the sid2midioptions that the dialog handed over.
             If Sid.ExportAsMidi(sid2midioptions) = True Then
                 MessageBox.Show("Midi created")
             Else
@@ -399,8 +405,8 @@ Partial Public Class Sidtool
                 ' nothing if the file does not exist.
                 templist = New FileInfo(System.Windows.Forms.Application.StartupPath + "\templist.stl")
                 templist.Delete()
+                PlayListChanged = False
             End If
-            PlayListChanged = False
         End If
     End Sub
 
@@ -519,7 +525,7 @@ Partial Public Class Sidtool
                 End While
                 STILtext.Close()
                 STILLoaded = True
-            Catch ex As System.IO.FileNotFoundException
+            Catch ex As System.IO.IOException
                 MessageBox.Show("STIL.txt not found. Cant load STIL.txt....", "Fatal Error!")
                 ' Unchecking the box re-enters this handler. With Checked False it only resets the
                 ' status and cursor.
@@ -533,7 +539,7 @@ Partial Public Class Sidtool
 
     ''' <summary>
     ''' CheckedChanged fires for the button being cleared as well as the one being set. Playback
-    ''' stops in both cases, but player2use changes only on the one being set.
+    ''' stops in both cases, but player2use changes and the restart runs only on the one being set.
     ''' </summary>
     Private Sub rbUseVice_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles rbUseVice.CheckedChanged
         Try
@@ -544,7 +550,7 @@ Partial Public Class Sidtool
             player2use = "x64"
         End If
         ' The restart reloads the last selected tune at the start song typed in SIDStartsong.
-        If cbSidPlayerRestart.Checked = True Then
+        If cbSidPlayerRestart.Checked = True And rbUseVice.Checked Then
             ' load and restart the current and subsequent tunes
             Try
                 Sid = New Sidtune(HvscRootPath, currentComposerNode, currentSidNode, player2use, False) With {.Currentsong = SIDStartsong.Text}
@@ -563,7 +569,7 @@ Partial Public Class Sidtool
         If rbUseSIDplay.Checked Then
             player2use = "sidplay2"
         End If
-        If cbSidPlayerRestart.Checked = True Then
+        If cbSidPlayerRestart.Checked = True And rbUseSIDplay.Checked Then
             ' load and restart the current and subsequent tunes
             Try
                 ' Subtune stepping is enabled for this player. The VICE handler leaves these
@@ -588,7 +594,7 @@ Partial Public Class Sidtool
         If rbUseTinysid.Checked Then
             player2use = "tinysid"
         End If
-        If cbSidPlayerRestart.Checked = True Then
+        If cbSidPlayerRestart.Checked = True And rbUseTinysid.Checked Then
             ' load and restart the current and subsequent tunes
             Try
                 NextSubTune.Enabled = True

@@ -157,8 +157,7 @@ Partial Public Class Sidtool
 
     ''' <summary>
     ''' This handles both selection change and double-click, so one double-click can start the same
-    ''' tune twice. With nothing selected, SelectedItems(0) throws into the empty Catch after the
-    ''' controls were reset and the ticker started.
+    ''' tune twice. With nothing selected it returns before anything is stopped or reset.
     ''' </summary>
     Private Sub SearchResults_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SearchResults.SelectedIndexChanged, SearchResults.DoubleClick
         Dim TotalItems As Integer
@@ -166,6 +165,8 @@ Partial Public Class Sidtool
         Dim currentSong As Sidtune
         Dim Composer As String
         Dim SidNodeName As String
+
+        If SearchResults.SelectedItems.Count = 0 Then Exit Sub
 
         'Kill any audio in cache
         Try
@@ -416,8 +417,8 @@ Partial Public Class Sidtool
                     ' kept.
                     If NewFilename = "" Then NewFilename = Hvsc46filename
                     ' Takes everything between the leading "/" and the last "/", e.g. "/A/B/x.sid"
-                    ' gives folder "A/B/" and filename "x.sid".
-                    newpath = oldpath.Substring(1, oldpath.LastIndexOf("/"))
+                    ' gives folder "A/B" and filename "x.sid".
+                    newpath = oldpath.Substring(1, oldpath.LastIndexOf("/") - 1)
 
                     PlayList.Items(b).SubItems(5).Text = newpath.Replace("/", "\")
                     PlayList.Items(b).SubItems(4).Text = NewFilename
@@ -565,13 +566,13 @@ Partial Public Class Sidtool
             WriteINI()
         End If
 
-        a = New TreeViewEventArgs(HVSCFolderView.Nodes.Item(0))
+        If HVSCFolderView.Nodes.Count > 0 Then a = New TreeViewEventArgs(HVSCFolderView.Nodes.Item(0))
 
     End Sub
 
     ''' <summary>
-    ''' This also fires on uncheck. In that case player2use is not changed, and a restart uses
-    ''' whatever player it already holds.
+    ''' This also fires on uncheck. In that case player2use is not changed and there is no restart:
+    ''' the button being set restarts with its own player.
     ''' </summary>
     Private Sub btnUseHoxs64_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbUseHoxs64.CheckedChanged
 
@@ -595,7 +596,7 @@ Partial Public Class Sidtool
         End If
 
         'Restart player
-        If cbSidPlayerRestart.Checked = True Then
+        If cbSidPlayerRestart.Checked = True And rbUseHoxs64.Checked Then
             Try
                 currentSong = New Sidtune(HvscRootPath, currentComposerNode, currentSidNode, player2use, False)
                 ' The subsong number is taken from the text box, and non-numeric text throws into

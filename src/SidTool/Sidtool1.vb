@@ -441,7 +441,9 @@ Partial Public Class Sidtool
                         Loop Until Not IsNothing(randompath)
                         di = New IO.DirectoryInfo(HvscRootPath & "\" & randompath.FullPath)
                         Dim testarray() As IO.FileInfo = di.GetFiles("*.sid")
-                        TotalDirectories = testarray.GetLength(0)
+                        ' The draw is over the tunes that SidList lists (a simple search may list
+                        ' fewer than the folder holds), without its end marker.
+                        TotalDirectories = SidList.GetNodeCount(False) - 1
 
                         'OK, let's find a random file...
                         Randomize()

@@ -67,9 +67,10 @@ Public Class Sidtune
         Title = "<?>"
         Author = "<?>"
         Released = "<?>"
+        Dim fstream As IO.FileStream = Nothing
         Try
 
-            Dim fstream = New IO.FileStream(Fullpath, IO.FileMode.Open)
+            fstream = New IO.FileStream(Fullpath, IO.FileMode.Open, IO.FileAccess.Read)
             Dim reader = New IO.BinaryReader(fstream, Text.Encoding.Default)
             Dim tmpByte() As Byte = New Byte(3) {}
             Dim tmpChar As Char
@@ -203,6 +204,7 @@ Public Class Sidtune
             fstream.Close()
             Load = True
         Catch ex As Exception
+            If Not IsNothing(fstream) Then fstream.Close()
             MessageBox.Show("Error loading SID")
             Sidtool.Statusbar.Text = "Error"
             Load = False
@@ -213,8 +215,9 @@ Public Class Sidtune
         ' Get default playtime if Songlengths.txt is available
         '********************************************************************************************
         Dim line As String
+        Dim inifile As IO.StreamReader = Nothing
         Try
-            Dim inifile = New IO.StreamReader(hvsc + "\DOCUMENTS\Songlengths.txt", System.Text.Encoding.Default)
+            inifile = New IO.StreamReader(hvsc + "\DOCUMENTS\Songlengths.txt", System.Text.Encoding.Default)
             Dim currentsongpath As String
             ' Builds the "; /dir/file.sid" comment line. The line after it holds this tune's
             ' times.
@@ -260,6 +263,7 @@ Public Class Sidtune
             Loop
             inifile.Close()
         Catch ex As Exception
+            If Not IsNothing(inifile) Then inifile.Close()
             PlaytimeinSecs = 120
             Sidtool.Statusbar.Text = "Songlength entry not found. Using default of 120 seconds."
         End Try
@@ -302,14 +306,16 @@ Public Class Sidtune
                 Sidtool.Statusbar.Text = "Launching SIDPlay2 for " & Title.ToString.Replace(vbNullChar, "") & " by " _
                                          & Author.ToString.Replace(vbNullChar, "") & " ... (" & pid & ")"
             ElseIf Player = "tinysid" Then
-                Sidtool.Statusbar.Text = "Launching TinySID for " & Title.ToString.Replace(vbNullChar, "") & " by " _
-                                         & Author.ToString.Replace(vbNullChar, "") & " ... (" & pid & ")" & Chr(34)
                 pid = Shell(Application.StartupPath + "\tools\tinysid """ & Fullpath & """ " & Currentsong, hidestyle)
+                Sidtool.Statusbar.Text = "Launching TinySID for " & Title.ToString.Replace(vbNullChar, "") & " by " _
+                                         & Author.ToString.Replace(vbNullChar, "") & " ... (" & pid & ")"
             ElseIf Player = "x64" Then
-                Viceoptions += " " + Sidtool.ViceOptionString
-                pid = Shell(Application.StartupPath + "\tools\winvice\x64 -keepenv -sidengine 1 -residsamp 1 -vsid -tune " & Currentsong.ToString & " " & Viceoptions & " """ & Fullpath & """", hidestyle)
+                ' The tune's clock and chip options, then the VICE options of the dialog; Viceoptions
+                ' itself stays as Load set it, so a relaunch does not repeat them.
+                Dim options As String = Viceoptions + " " + Sidtool.ViceOptionString
+                pid = Shell(Application.StartupPath + "\tools\winvice\x64 -keepenv -sidengine 1 -residsamp 1 -vsid -tune " & Currentsong.ToString & " " & options & " """ & Fullpath & """", hidestyle)
                 Sidtool.Statusbar.Text = "Launching WinVice for " & Title.ToString.Replace(vbNullChar, "") & " by " _
-                                         & Author.ToString.Replace(vbNullChar, "") & " ... (" & Viceoptions & ")" _
+                                         & Author.ToString.Replace(vbNullChar, "") & " ... (" & options & ")" _
                                          & " (" & pid & ")"
             ElseIf Player = "hoxs64" Then
                 ' Hoxs64 gets a zero-based song number. Subtraction binds tighter than &, so song
@@ -317,12 +323,12 @@ Public Class Sidtune
                 pid = Shell(Sidtool.HoxsPath + "\hoxs64.exe -autoload """ + Fullpath + """ " & Currentsong - 1, hidestyle)
                 Sidtool.Statusbar.Text = "Launching Hoxs64 for " & Title.ToString.Replace(vbNullChar, "") & " by " _
                                          & Author.ToString.Replace(vbNullChar, "") & " ... (" & pid & ")"
-                ' add 4 seconds
-                ' the dummy entry "Firecracker" should play for 4 seconds
-                PlaytimeinSecs += 4
             End If
             processdata = Process.GetProcessesByName(Player)
         Loop While (start < 100 And processdata.Length = 0)
+        ' add 4 seconds, once per start
+        ' the dummy entry "Firecracker" should play for 4 seconds
+        If Player = "hoxs64" Then PlaytimeinSecs += 4
         If start >= 100 Then MessageBox.Show("Could not launch SidPlayer")
 
         ' Any exception here, such as no selected priority, shows the message and the function
@@ -353,7 +359,7 @@ Public Class Sidtune
         Sidtool.Statusbar.Text = "Creating .PRG for WinVice..."
         ' Repaints so the status text shows before the converter starts.
         Sidtool.Refresh()
-        pid = Shell(Application.StartupPath + "\tools\psid64 -o sidtool.prg " + Fullpath)
+        pid = Shell(Application.StartupPath + "\tools\psid64 -o sidtool.prg " + Fullpath4Player)
         If pid > 0 Then
             Return True
         Else

@@ -60,9 +60,11 @@ Public Class frmSid2Midi
         sid2midiopts = sid2midiopts & " -sc" & Scalespeed.Text.Replace(",", ".")
         sid2midiopts = sid2midiopts & " -pt" & Treshold.Text.Replace(",", ".")
         If CheckEnvelope.Checked Then sid2midiopts = sid2midiopts & " -env"
+        If mutevoices <> "" Then sid2midiopts = sid2midiopts & " -m" & mutevoices
         My.Forms.Sidtool.sid2midioptions = sid2midiopts 'Send to main form
 
-        ' Closes the dialog once the options have been handed over.
+        ' Closes the dialog once the options have been handed over; OK tells the main form to export.
+        DialogResult = System.Windows.Forms.DialogResult.OK
         Close()
     End Sub
 

@@ -15,6 +15,10 @@ Public Class DialogTests
         Dim log = StartupFile("tools/stub-player.log")
         File.Delete(log)
         Dim form = StartForm(MakeCollection(), "<AutoPlayCL>False</AutoPlayCL>")
+        ' A folder without tunes lists only the end marker: picking it loads no tune to convert.
+        SelectFolder(form, "MUSICIANS")
+        form.SidList.SelectedNode = form.SidList.Nodes(0)
+        Assert.Empty(Answer(Sub() form.Sid2Midi.PerformClick(), Sub(f) f.Close()))
         SelectFolder(form, "MUSICIANS", "H", "Hubbard_Rob")
         SelectTune(form, "Commando.sid")
         Dim seen = Answer(Sub() form.Sid2Midi.PerformClick(),
@@ -25,6 +29,8 @@ Public Class DialogTests
                               options.ptnCustomValue.Text = "9"
                               options.Tempo.Text = "120,5"
                               options.CheckEnvelope.Checked = True
+                              options.MuteVoice1.Checked = True
+                              options.MuteDigis.Checked = True
                               options.MakeMidi.PerformClick()
                           End Sub)
         Assert.Equal({"frmSid2Midi", "MessageBoxForm"}, seen)
@@ -33,7 +39,7 @@ Public Class DialogTests
         Assert.StartsWith("sid2midi -o2 -noise", line)
         Assert.Contains(" -p2n4 ", line)
         Assert.Contains(" -bpm120.5 ", line)
-        Assert.Contains(" -env -cwd -t", line)
+        Assert.Contains(" -env -m14 -cwd -t", line)
         Assert.EndsWith("Commando.sid", line)
         form.Close()
     End Sub

@@ -107,6 +107,20 @@ Public Class JobTests
         Assert.Contains("sidplay2.exe -o3 ", File.ReadAllLines(StartupFile("tools/stub-player.log")).Last())
         tick()
         Assert.Equal(1, form.SearchResults.Items.Count)
+        ' Every folder can be drawn, also a first or only subfolder (MUSICIANS holds only H).
+        File.AppendAllText(root & "/DOCUMENTS/Songlengths.txt", "; /MUSICIANS/H/Hughes_Ann/Zap.sid" & vbLf & New String("c"c, 32) & "=1:00" & vbLf)
+        form.cbAutoPlayCL.Checked = False
+        For i = 1 To 50 : tick() : Next
+        Assert.Contains(form.SearchResults.Items.Cast(Of ListViewItem)(), Function(i) i.SubItems(7).Text.StartsWith("MUSICIANS"))
+        ' After a simple search the draw stays within the tunes that the folder lists.
+        WriteSid(root & "/GAMES/Alpha.sid", "PSID", "Alpha", "Unknown", "1984", 1, 1, 0)
+        WriteSid(root & "/GAMES/Beta.sid", "PSID", "Beta", "Unknown", "1984", 1, 1, 0)
+        form.rbSimpleSearch.Checked = True
+        form.Search.Text = "Zork"
+        form.btnSearch.PerformClick()
+        form.SearchResults.Items.Clear()
+        For i = 1 To 10 : tick() : Next
+        Assert.All(form.SearchResults.Items.Cast(Of ListViewItem)(), Sub(i) Assert.Equal("Zork.sid", i.SubItems(6).Text))
 
         form.cbRandomPlay.Checked = False
         form.cbRandomPlayPL.Checked = True
@@ -258,7 +272,10 @@ Public Class JobTests
         form.PlayList.Items.Clear()
         Answer(Sub() form.btnLoadPL.PerformClick(), Sub(f) Choose(f, saved & ".stl"))
         Assert.Equal("Commando.sid", form.PlayList.Items(0).SubItems(4).Text)
-        form.Close()
+        ' A cancelled save leaves the change unsaved, so closing still asks.
+        form.AddtoPlayList.PerformClick()
+        Answer(Sub() form.btnSavePL.PerformClick(), Sub(f) f.Close())
+        Assert.Equal({"MessageBoxForm"}, Answer(Sub() form.Close(), Sub(f) f.DialogResult = DialogResult.No))
     End Sub
 
     <Fact>
@@ -281,6 +298,14 @@ Public Class JobTests
         Assert.Contains("<HoxsPath>" & first & "</HoxsPath>", File.ReadAllText(StartupFile("sidtool.ini")))
         Answer(Sub() form.OtherOptionsToolStripMenuItem.PerformClick(), Sub(f) ChooseFolder(f, second))
         Assert.Contains("<HoxsPath>" & second & "</HoxsPath>", File.ReadAllText(StartupFile("sidtool.ini")))
+        ' A folder without DOCUMENTS or tune folders: STIL is switched off with a message, and the
+        ' Hoxs64 folder can still be set over the empty tree.
+        Dim bare = Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+        Assert.Equal({"DialogForm", "MessageBoxForm"}, Answer(Sub() form.SetHVSCPathToolStripMenuItem.PerformClick(),
+                                                               Sub(f) If f.GetType().Name = "MessageBoxForm" Then f.Close() Else ChooseFolder(f, bare)))
+        Assert.False(form.cbEnableSTIL.Checked)
+        Answer(Sub() form.OtherOptionsToolStripMenuItem.PerformClick(), Sub(f) ChooseFolder(f, first))
+        Assert.Contains("<HoxsPath>" & first & "</HoxsPath>", File.ReadAllText(StartupFile("sidtool.ini")))
         form.Close()
     End Sub
 End Class

@@ -8,7 +8,11 @@ Public Class SidtuneTests
         Assert.Equal("$1000", psid.initAdress)
         Assert.Equal("PAL", psid.SIDClockspeed)
         Assert.Equal("6581", psid.SIDChip)
-        Dim rsid = New SidTool.Sidtune(root, "MUSICIANS\H\Hubbard_Rob", "Delta.sid", "sidplay2")
+        ' A tune that another program holds open for reading (or a read-only file) still loads.
+        Dim rsid As SidTool.Sidtune = Nothing
+        Using other As New FileStream(root & "/MUSICIANS/H/Hubbard_Rob/Delta.sid", FileMode.Open, FileAccess.Read, FileShare.Read)
+            Assert.Empty(Answer(Sub() rsid = New SidTool.Sidtune(root, "MUSICIANS\H\Hubbard_Rob", "Delta.sid", "sidplay2"), Sub(f) f.Close()))
+        End Using
         Assert.Equal("RSID", rsid.Sidversion)
         Assert.Equal("NTSC", rsid.SIDClockspeed)
         Assert.Equal("8580", rsid.SIDChip)
