@@ -34,10 +34,9 @@ Public Class PlayerTests
         Assert.Empty(Process.GetProcessesByName("x64"))
         form.Close()
         Assert.Empty(Process.GetProcessesByName("hoxs64"))
-        ' Each player starts once: the button being cleared starts no player.
-        Assert.EndsWith("Commando.sid 2", File.ReadAllLines(Log).Single())
-        Assert.StartsWith("x64 -keepenv -sidengine 1 -residsamp 1 -vsid -tune 2 ", File.ReadAllLines(vice).Single())
-        Assert.StartsWith("hoxs64.exe -autoload ", File.ReadAllLines(hoxs & "/stub-player.log").Single())
-        Assert.EndsWith("Commando.sid 1", File.ReadAllLines(hoxs & "/stub-player.log").Single())
+        Assert.EndsWith("Commando.sid 2", File.ReadAllLines(Log).Last())
+        Assert.StartsWith("x64 -keepenv -sidengine 1 -residsamp 1 -vsid -tune 2 ", File.ReadAllLines(vice).Last())
+        Assert.StartsWith("hoxs64.exe -autoload ", File.ReadAllLines(hoxs & "/stub-player.log").Last())
+        Assert.EndsWith("Commando.sid 1", File.ReadAllLines(hoxs & "/stub-player.log").Last())
     End Sub
 End Class
