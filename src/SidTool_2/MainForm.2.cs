@@ -69,7 +69,7 @@ public partial class MainForm
 
 		var rows = PlayList.Items.Count;
 		// This runs even after a cancel and reports the current count.
-		Statusbar.Text = $"Loaded {rows} songs from Playlist. Please saved if satisfied.";
+		SetStatusText($"Loaded {rows} songs from Playlist. Please saved if satisfied.");
 	}
 
 	/// <summary>

@@ -257,9 +257,11 @@ namespace SidTool_2
             this.HVSCFolderView.BeginUpdate();
 
             this.HVSCFolderView.SelectedNode = GetNodeFromPath(this.HVSCFolderView.Nodes, this.sCurrentComposerNode);
-            this.HVSCFolderView.SelectedNode.EnsureVisible();
+            // A folder or tune that the tree does not show (a search filters it, or the collection
+            // lacks it) leaves nothing selected to scroll to.
+            this.HVSCFolderView.SelectedNode?.EnsureVisible();
             this.SidList.SelectedNode = GetNodeFromPath(this.SidList.Nodes, this.sCurrentSidNode);
-            this.SidList.SelectedNode.EnsureVisible();
+            this.SidList.SelectedNode?.EnsureVisible();
 
             var playListText=this.PlayList.FocusedItem.SubItems[2].Text.Split(' ');
             // Throws if the first token of column 2 is not an integer.

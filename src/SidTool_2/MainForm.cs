@@ -122,6 +122,7 @@ namespace SidTool_2
                     }
                     else
                     {
+                        var previous = Sid;
                         try
                         {
                             //Jump to first subtune
@@ -139,9 +140,11 @@ namespace SidTool_2
                             }
                         }
 
-                        // Keeps moving to further files until one meets the minimum play time.
-                        while (Sid.GetPlayTime() < options.SkipBelowMinPlaytime)
+                        // Keeps moving to further files until one meets the minimum play time, and
+                        // stops when a move leaves the tune as it was (the end of the collection).
+                        while (Sid != previous && Sid.GetPlayTime() < options.SkipBelowMinPlaytime)
                         {
+                            previous = Sid;
                             if (HVSCFolderView.SelectedNode != null)
                             {
                                 NextSid(HVSCFolderView.SelectedNode);
@@ -283,7 +286,7 @@ namespace SidTool_2
                         var sKeyName = "/" + GetPathFromNodeName(sComposerNode) + "/" + Sid.Name;
                         if (dicSTILDetails.ContainsKey(sKeyName))
                         {
-                            var reg = new Regex(sSearchPattern, RegexOptions.IgnoreCase);
+                            var reg = new Regex(Regex.Escape(sSearchPattern), RegexOptions.IgnoreCase);
                             // STIL text is matched as a plain, case-sensitive substring.
                             if (dicSTILDetails[sKeyName].Contains(sSearchPattern))
                             {
@@ -393,7 +396,7 @@ namespace SidTool_2
                 try
                 {
                     // We are inside a folder with the next songs
-                    if ((SidList.GetNodeCount(false) > 0) && (SidList.SelectedNode.Index < SidList.GetNodeCount(false) - 1))
+                    if ((SidList.GetNodeCount(false) > 0) && (SidList.SelectedNode != null) && (SidList.SelectedNode.Index < SidList.GetNodeCount(false) - 1))
                     {
                         SidList.SelectedNode = SidList.SelectedNode.NextNode;
                     }
@@ -885,6 +888,8 @@ namespace SidTool_2
                         // lines and a blank separator, the layout LoadPlayList reads back.
                         if (item.SubItems[4].Text == "")
                             continue;
+                        // Rows read from an older layout have six columns; the missing ones are saved empty.
+                        while (item.SubItems.Count < 9) item.SubItems.Add("");
                         output.WriteLine(item.SubItems[0].Text.Trim().Replace("\0", string.Empty));
                         output.WriteLine(item.SubItems[1].Text.Trim().Replace("\0", string.Empty));
                         output.WriteLine(item.SubItems[2].Text.Trim().Replace("\0", string.Empty));
@@ -1007,7 +1012,7 @@ namespace SidTool_2
                 }
 
                 var iCount = PlayList.Items.Count;
-                Statusbar.Text = @"Loaded " + iCount + @" songs from Playlist.";
+                SetStatusText(@"Loaded " + iCount + @" songs from Playlist.");
                 SetWindowTitle();
 
                 if (bPLNotUpdated)
@@ -1034,6 +1039,8 @@ namespace SidTool_2
                     {
                         if (item.SubItems[4].Text == "")
                             continue;
+                        // Rows read from an older layout have six columns; the missing ones are saved empty.
+                        while (item.SubItems.Count < 9) item.SubItems.Add("");
                         output.WriteLine(item.SubItems[0].Text.Trim().Replace("\0", string.Empty));
                         output.WriteLine(item.SubItems[1].Text.Trim().Replace("\0", string.Empty));
                         output.WriteLine(item.SubItems[2].Text.Trim().Replace("\0", string.Empty));

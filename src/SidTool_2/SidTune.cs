@@ -324,7 +324,7 @@ namespace SidTool_2
             }
             catch
             {
-                int defTime = (new OptionsForm()).GetOptions().DefaultPlayTime;
+                int defTime = frmOptions.GetOptions().DefaultPlayTime;
                 sidDetails.PlaytimeinSecs = defTime;
                 return defTime;
 
@@ -386,7 +386,8 @@ namespace SidTool_2
             try
             {
                 byte[] arrBytes = new byte[4];
-                var fs = new FileStream(sFullpath, FileMode.Open);
+                // Read access only; the using closes the file when a header read throws.
+                using var fs = new FileStream(sFullpath, FileMode.Open, FileAccess.Read);
                 BinaryReader br = new BinaryReader(fs, Encoding.Default);
                 arrBytes = br.ReadBytes(4);
 

@@ -114,6 +114,12 @@ public class JobTests
         Tick(1000);
         Assert.Equal("3", song.Text);
         Assert.True(Logged("sidplay", " -o3 "));
+        // A minimum above the collection's last tune ends the walk with one "Done playing.".
+        var options = form.Get<Options>("options");
+        options.SkipBelowMinPlaytime = 200;
+        form.Select("MUSICIANS", "H", "Huelsbeck_Chris", "Shades.sid");
+        var boxes = 0;
+        Assert.Equal(new[] { "MessageBoxForm" }, Answer(() => Tick(1000), f => { f.Close(); if (++boxes == 3) options.SkipBelowMinPlaytime = 0; }));
         form.Quit();
     }
 
@@ -181,6 +187,17 @@ public class JobTests
         Assert.True(Logged("sidplay", " -o3 "));
         form.Get<ToolStripMenuItem>("PlayShowInHvscMenuItem").PerformClick();
         Assert.Equal("Great_Giana_Sisters.sid", form.Get<TreeView>("SidList").SelectedNode.Text);
+        // A search that leaves the entry's folder out of the tree: the tune is shown all the same.
+        form.Get<TextBox>("Search").Text = "Zork";
+        Answer(form.Get<Button>("BtnSearch").PerformClick, f => f.Close());
+        form.Get<ToolStripMenuItem>("PlayShowInHvscMenuItem").PerformClick();
+        Assert.StartsWith("Great Giana Sisters", form.Get<TextBox>("lblSidTitle").Text);
+        // A list in the six-field layout is saved back whole, in the current layout.
+        var old = Path.Combine(root, "old.stl");
+        File.WriteAllText(old, "Shades\nChris Huelsbeck\n1 / 1\n02:05\nShades.sid\nMUSICIANS\\H\\Huelsbeck_Chris\n\n");
+        Answer(() => form.Get<Button>("BtnPlayListLoad").PerformClick(), f => ChooseFile(f, old));
+        Assert.Empty(Answer(() => form.Get<Button>("BtnPlayListSave").PerformClick(), f => f.Close()));
+        Assert.Equal(new[] { "Shades", "Chris Huelsbeck", "1 / 1", "02:05", "Shades.sid", @"MUSICIANS\H\Huelsbeck_Chris", "", "", "", "" }, File.ReadAllLines(old));
         form.Quit();
     }
 
