@@ -176,8 +176,9 @@ Partial Public Class Sidtool
         If rebuildComposers = True Then
             ' The tune list is cleared because its composer node may be pruned below. The folder
             ' selection goes with it, so selecting that folder again (by hand or by random play)
-            ' lists its tunes anew.
+            ' lists its tunes anew. Without a tune selected, Clear selects no next tune to load.
             HVSCFolderView.SelectedNode = Nothing
+            SidList.SelectedNode = Nothing
             SidList.Nodes.Clear()
             Dim numTopNodes As Integer = 0
             numTopNodes = HVSCFolderView.GetNodeCount(False)

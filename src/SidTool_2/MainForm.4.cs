@@ -107,6 +107,8 @@ namespace SidTool_2
           StopSid();
           BuildComposerList();
           this.Search.Text = "";
+          // Without a selection, Clear selects no next tune of a folder that the rebuild removed.
+          this.SidList.SelectedNode = null;
           this.SidList.Nodes.Clear();
         }
 

@@ -256,6 +256,9 @@ public class JobTests
         var form = StartForm(MakeCollection());
         var tree = form.Get<TreeView>("HVSCFolderView");
         var search = form.Get<TextBox>("Search");
+        // Clearing with a tune selected in a folder of two tunes.
+        form.Select("MUSICIANS", "H", "Huelsbeck_Chris", "Great_Giana_Sisters.sid");
+        form.Get<Button>("btnClearSearch").PerformClick();
         search.Text = "Giana";
         Answer(form.Get<Button>("BtnSearch").PerformClick, f => f.Close());
         Assert.Equal(new[] { "MUSICIANS (0)" }, Texts(tree.Nodes));
