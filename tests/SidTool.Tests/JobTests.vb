@@ -75,6 +75,12 @@ Public Class JobTests
                        SetField(form, "tickercount", 10000)
                        Handle(form, "Timer_Tick")
                    End Sub
+        ' From the end of GAMES the walk passes MUSICIANS and H, folders without tunes.
+        SelectFolder(form, "GAMES")
+        SelectTune(form, "Zork.sid")
+        form.cbContPlay.Checked = True
+        tick()
+        Assert.Equal("Commando.sid", form.SidList.SelectedNode.Text)
         SelectFolder(form, "MUSICIANS", "H", "Hubbard_Rob")
         SelectTune(form, "Commando.sid")
         form.AddtoPlayList.PerformClick()
