@@ -428,7 +428,6 @@ Partial Public Class Sidtool
                         Dim DirectorynodesCount As Integer = HVSCFolderView.GetNodeCount(False)
                         Dim dirnode As Integer
                         Dim randompath As TreeNode
-                        Dim di As IO.DirectoryInfo
                         Dim randomfile As Integer
 
                         Do
@@ -439,8 +438,6 @@ Partial Public Class Sidtool
                             randompath = getrandomDir(HVSCFolderView.Nodes(dirnode))
                             'lets see if we found one. If not, lets find one (recursivly) 
                         Loop Until Not IsNothing(randompath)
-                        di = New IO.DirectoryInfo(HvscRootPath & "\" & randompath.FullPath)
-                        Dim testarray() As IO.FileInfo = di.GetFiles("*.sid")
                         ' The draw is over the tunes that SidList lists (a simple search may list
                         ' fewer than the folder holds), without its end marker.
                         TotalDirectories = SidList.GetNodeCount(False) - 1
@@ -448,7 +445,6 @@ Partial Public Class Sidtool
                         'OK, let's find a random file...
                         Randomize()
                         randomfile = Int(0.0 + Rnd() * TotalDirectories)
-                        Dim datFiles As String = testarray(randomfile).ToString
                         ' Play random SID here
                         SidList.SelectedNode = SidList.Nodes(randomfile)
                         Call TickerReset()
