@@ -125,7 +125,7 @@ Partial Public Class Sidtool
                 stilText = ""
                 strSearchFolder = ""
                 ' The STIL key for a folder has the form "/A/B/", built from FullPath "A\B".
-                strSearchFolder = "/" & HVSCFolderView.SelectedNode.FullPath.ToString.Replace("\", "/") & "/"
+                strSearchFolder = "/" & HVSCFolderView.SelectedNode.FullPath.Replace("\", "/") & "/"
                 strSearchFolder = strSearchFolder.Replace("//", "/")
                 j = STILindex.GetUpperBound(0)
                 ' Index 0 of STILindex is never compared.
@@ -220,7 +220,7 @@ Partial Public Class Sidtool
 
     End Sub
 
-    Private Sub Me_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub Me_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.Control And e.KeyCode = Keys.C Then
             ' Copies the current tune as a STIL-style path.
             System.Windows.Forms.Clipboard.SetText(("/" & currentComposerNode.Replace("\", "/") & "/" & currentSidNode).Replace("//", "/"))
@@ -424,7 +424,7 @@ Partial Public Class Sidtool
                 End If
                 If Not PlaytimeOK Then
                     Do
-                        Dim TotalDirectories As Integer
+                        Dim TotalTunes As Integer
                         Dim DirectorynodesCount As Integer = HVSCFolderView.GetNodeCount(False)
                         Dim dirnode As Integer
                         Dim randompath As TreeNode
@@ -440,11 +440,11 @@ Partial Public Class Sidtool
                         Loop Until Not IsNothing(randompath)
                         ' The draw is over the tunes that SidList lists (a simple search may list
                         ' fewer than the folder holds), without its end marker.
-                        TotalDirectories = SidList.GetNodeCount(False) - 1
+                        TotalTunes = SidList.GetNodeCount(False) - 1
 
                         'OK, let's find a random file...
                         Randomize()
-                        randomfile = Int(0.0 + Rnd() * TotalDirectories)
+                        randomfile = Int(0.0 + Rnd() * TotalTunes)
                         ' Play random SID here
                         SidList.SelectedNode = SidList.Nodes(randomfile)
                         Call TickerReset()

@@ -33,7 +33,7 @@ Partial Public Class Sidtool
 
             ' One Try covers every setting, so the first missing file or bad value (non-numeric
             ' size, short WinPos or column list) skips all settings after it.
-            Dim iniPath As String = Application.StartupPath.ToString & "\" & "sidtool.ini"
+            Dim iniPath As String = Application.StartupPath & "\" & "sidtool.ini"
             Dim xmlDoc As New XmlDocument()
             xmlDoc.Load(iniPath)
             Dim List As XmlNodeList
@@ -47,7 +47,6 @@ Partial Public Class Sidtool
             If HvscRootPath <> "" And Not IsNothing(HvscRootPath) Then
                 Dim DirInfo As New System.IO.DirectoryInfo(HvscRootPath)
                 If DirInfo.Exists = True Then
-                    HvscRootPath = HvscRootPath
                     BuildComposerList("*")
                 End If
             End If
@@ -308,9 +307,9 @@ Partial Public Class Sidtool
     End Sub
 
     Private Sub UpdateDisplay()
-        SidAuthor.Text = Sid.Author.ToString()
-        SIDReleased.Text = Sid.Released.ToString()
-        SidTitle.Text = Sid.Title.ToString()
+        SidAuthor.Text = Sid.Author
+        SIDReleased.Text = Sid.Released
+        SidTitle.Text = Sid.Title
         SIDStartsong.Text = Sid.Currentsong
         SIDSubsongs.Text = Sid.Subsongs
         SIDInit.Text = Sid.initAdress
@@ -459,11 +458,9 @@ Partial Public Class Sidtool
     End Sub
 
     Private Sub btnStartPlaying_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStartPlaying.Click
-        Dim t_sid As Sidtune
         ' The tune is rebuilt from the current nodes, and the start song is read from the text
         ' box, so the value shown there is what plays.
-        t_sid = New Sidtune(HvscRootPath, currentComposerNode, currentSidNode, player2use, False)
-        Sid = t_sid
+        Sid = New Sidtune(HvscRootPath, currentComposerNode, currentSidNode, player2use, False)
         ' tickercount is shared with buildDatabase, which uses it as a progress counter.
         tickercount = 0
         Sid.Currentsong = SIDStartsong.Text
@@ -500,8 +497,7 @@ Partial Public Class Sidtool
     End Function
 
     Private Function getrandomDir(ByVal tn As System.Windows.Forms.TreeNode) As TreeNode
-        Dim fooNode As TreeNode
-        Dim haveSid As Boolean = False
+        Dim randomNode As TreeNode
         Dim i As Integer
         Dim j As Integer
         Dim anzahl As Integer
@@ -513,10 +509,10 @@ Partial Public Class Sidtool
             j = Int(Rnd() * anzahl)
             i = Int(Rnd() * 2)
             If i = 1 Then
-                fooNode = getrandomDir(tn.Nodes(j))
-                If Not IsNothing(fooNode) Then
-                    HVSCFolderView.SelectedNode = fooNode
-                    Return fooNode
+                randomNode = getrandomDir(tn.Nodes(j))
+                If Not IsNothing(randomNode) Then
+                    HVSCFolderView.SelectedNode = randomNode
+                    Return randomNode
                 Else
                     ' Used when nothing deeper was found: the chosen child is taken if it holds
                     ' .sid files itself.
@@ -528,7 +524,7 @@ Partial Public Class Sidtool
                 End If
             End If
         End If
-        If hasFilesSearchedfor("*.sid", tn) Or haveSid Then
+        If hasFilesSearchedfor("*.sid", tn) Then
             HVSCFolderView.SelectedNode = tn
             Return tn
         End If
@@ -557,11 +553,9 @@ Partial Public Class Sidtool
             Me.Refresh()
             If fileInfo.GetLength(0) > 0 Then
                 For Each fileLoop As System.IO.FileInfo In fileInfo
-                    Dim t_sid As Sidtune
-                    t_sid = New Sidtune(HvscRootPath, tn.FullPath, fileLoop.Name, player2use, False)
                     ' Sid is reused as scratch while indexing, so the tune loaded before indexing
                     ' is dropped.
-                    Sid = t_sid
+                    Sid = New Sidtune(HvscRootPath, tn.FullPath, fileLoop.Name, player2use, False)
                     ' Each record is nine lines plus a blank line, in this order. Whatever reads
                     ' the index depends on this order.
                     SearchDB.WriteLine(Sid.Filename)

@@ -316,7 +316,7 @@ Partial Public Class Sidtool
         fSavePL()
     End Sub
 
-    Private Sub ToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Sid2Midi.Click
+    Private Sub Sid2Midi_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Sid2Midi.Click
         Dim sid2midi As FileInfo
         sid2midi = New FileInfo(System.Windows.Forms.Application.StartupPath + "\tools\sid2midi.exe")
         ' A selection that loaded no tune leaves nothing to convert.
@@ -484,9 +484,9 @@ Partial Public Class Sidtool
     End Sub
 
     ''' <summary>
-    ''' Despite its name, this handles KeyDown. Only Enter starts a search.
+    ''' Only Enter starts a search.
     ''' </summary>
-    Private Sub Search_TextChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Search.KeyDown
+    Private Sub Search_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Search.KeyDown
         If e.KeyCode = Keys.Enter Then
             btnSearch_Click(sender, e)
         End If

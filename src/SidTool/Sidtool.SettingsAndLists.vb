@@ -12,12 +12,12 @@ Partial Public Class Sidtool
 
         Dim inifile As StreamWriter
         Dim Inipath As String
-        Dim ProppyString As String
+        Dim ColumnWidths As String
         Dim s As Integer
 
         Try
-            ProppyString = ""
-            Inipath = Application.StartupPath.ToString() + "\sidtool.ini"
+            ColumnWidths = ""
+            Inipath = Application.StartupPath + "\sidtool.ini"
             ' Each save overwrites the whole file in the system ANSI code page. Values are written
             ' without escaping, so a path containing "<" or "&" ends up in the file as is.
             inifile = New StreamWriter(Inipath, False, System.Text.Encoding.Default)
@@ -41,29 +41,29 @@ Partial Public Class Sidtool
             ' LastHVSCFolder and LastSID. LastSID is also skipped whenever the folder view has no
             ' selection.
             Try
-                If HVSCFolderView.SelectedNode.FullPath.ToString <> "" Then inifile.WriteLine("<LastHVSCFolder>" + HVSCFolderView.SelectedNode.FullPath + "</LastHVSCFolder>")
-                If SidList.SelectedNode.FullPath.ToString <> "" Then inifile.WriteLine("<LastSID>" + SidList.SelectedNode.FullPath.ToString + "</LastSID>")
+                If HVSCFolderView.SelectedNode.FullPath <> "" Then inifile.WriteLine("<LastHVSCFolder>" + HVSCFolderView.SelectedNode.FullPath + "</LastHVSCFolder>")
+                If SidList.SelectedNode.FullPath <> "" Then inifile.WriteLine("<LastSID>" + SidList.SelectedNode.FullPath + "</LastSID>")
             Catch ex As Exception
             End Try
-            ProppyString = ""
+            ColumnWidths = ""
             ' Needs at least 6 playlist columns and 8 result columns, otherwise the outer Catch
             ' reports a failure. Widths are joined with a trailing "#", e.g.
             ' "120#80#60#60#200#300#".
             For s = 0 To 5
-                ProppyString = ProppyString + Me.PlayList.Columns(s).Width.ToString + "#"
+                ColumnWidths = ColumnWidths + Me.PlayList.Columns(s).Width.ToString + "#"
             Next s
 
-            inifile.WriteLine("<PLProps>" + ProppyString + "</PLProps>")
-            ProppyString = ""
+            inifile.WriteLine("<PLProps>" + ColumnWidths + "</PLProps>")
+            ColumnWidths = ""
             For s = 0 To 7
-                ProppyString = ProppyString + Me.SearchResults.Columns(s).Width.ToString + "#"
+                ColumnWidths = ColumnWidths + Me.SearchResults.Columns(s).Width.ToString + "#"
             Next s
-            inifile.WriteLine("<SRProps>" + ProppyString + "</SRProps>")
+            inifile.WriteLine("<SRProps>" + ColumnWidths + "</SRProps>")
 
             ' When no Hoxs64 folder has been chosen, the HoxsPath tag is left out rather than
             ' written empty.
             If Not IsNothing(HoxsPath) Then
-                inifile.WriteLine("<HoxsPath>" + HoxsPath.ToString + "</HoxsPath>")
+                inifile.WriteLine("<HoxsPath>" + HoxsPath + "</HoxsPath>")
             End If
 
             inifile.WriteLine("</Configuration>")
@@ -74,7 +74,7 @@ Partial Public Class Sidtool
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowViceSubsongNotice(ByVal sender As Object, ByVal e As System.EventArgs)
 
         MessageBox.Show("Currently there is no option in Winvice to play a certain subsong. " + vbLf + vbCr + "Therefore clicking bookmarked subsongs in your playlist will result in the default song being played.")
 
@@ -213,8 +213,8 @@ Partial Public Class Sidtool
 
             ' Subitem 6 holds the tune node name and 7 the composer. Both are kept so that
             ' switching player can rebuild the same tune.
-            SidNodeName = SearchResults.SelectedItems(0).SubItems(6).Text.ToString
-            Composer = SearchResults.SelectedItems(0).SubItems(7).Text.ToString()
+            SidNodeName = SearchResults.SelectedItems(0).SubItems(6).Text
+            Composer = SearchResults.SelectedItems(0).SubItems(7).Text
 
             ' Backslashes are stripped so the stored name matches the tune node.
             currentSidNode = SidNodeName.Replace("\", "")
@@ -344,7 +344,7 @@ Partial Public Class Sidtool
         End If
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub UpdatePlaylistToHvsc46(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         Dim b As Integer
         Dim Hvsc46Path As String
@@ -398,9 +398,9 @@ Partial Public Class Sidtool
         For b = 0 To TotalItems - 1
             ' Entries are "/" + folder + "/" + filename with forward slashes, e.g. folder
             ' "MUSICIANS\A\Artist" and file "Tune.sid" give "/MUSICIANS/A/Artist/Tune.sid".
-            oldpath = "/" + PlayList.Items(b).SubItems(5).Text.ToString + "/" + PlayList.Items(b).SubItems(4).Text.ToString
+            oldpath = "/" + PlayList.Items(b).SubItems(5).Text + "/" + PlayList.Items(b).SubItems(4).Text
             oldpath = oldpath.Replace("\", "/")
-            Hvsc46filename = Me.PlayList.Items(b).SubItems(4).Text.ToString
+            Hvsc46filename = Me.PlayList.Items(b).SubItems(4).Text
             a = 1
             Do Until a > 3000
 
@@ -433,7 +433,7 @@ Partial Public Class Sidtool
 
                 ' Folder entries in the update are matched as "/" + folder + "/", and the new
                 ' value has its leading "/" dropped before it is stored.
-                If Hvsc46Old(a) = "/" + PlayList.Items(b).SubItems(5).Text.ToString.Replace("\", "/") + "/" Then
+                If Hvsc46Old(a) = "/" + PlayList.Items(b).SubItems(5).Text.Replace("\", "/") + "/" Then
                     newpath = Hvsc46New(a)
                     PlayList.Items(b).SubItems(5).Text = newpath.Replace("/", "\").Substring(1)
                     'found the dir
@@ -550,11 +550,10 @@ Partial Public Class Sidtool
 
     End Sub
 
-    Private Sub SetHoxs64PathToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OtherOptionsToolStripMenuItem.Click
+    Private Sub OtherOptionsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OtherOptionsToolStripMenuItem.Click
 
         Dim BrowseFolder As New FolderBrowserDialog
         Dim Doit As DialogResult
-        Dim a As TreeViewEventArgs
 
         BrowseFolder.Description = "Please select the 'Hoxs64' folder" + vbLf + vbCr
 
@@ -566,15 +565,13 @@ Partial Public Class Sidtool
             WriteINI()
         End If
 
-        If HVSCFolderView.Nodes.Count > 0 Then a = New TreeViewEventArgs(HVSCFolderView.Nodes.Item(0))
-
     End Sub
 
     ''' <summary>
     ''' This also fires on uncheck. In that case player2use is not changed and there is no restart:
     ''' the button being set restarts with its own player.
     ''' </summary>
-    Private Sub btnUseHoxs64_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbUseHoxs64.CheckedChanged
+    Private Sub rbUseHoxs64_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbUseHoxs64.CheckedChanged
 
         Dim currentSong As Sidtune
 
@@ -614,7 +611,7 @@ Partial Public Class Sidtool
 
     End Sub
 
-    Private Sub SetHoxs64PathToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetHoxs64PathToolStripMenuItem.Click
+    Private Sub SetHoxs64PathToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetHoxs64PathToolStripMenuItem.Click
 
         Dim BrowseFolder As New FolderBrowserDialog
         Dim Doit As DialogResult

@@ -97,15 +97,15 @@ Public Class Sidtune
             'Get loadaddress
             tmpByte = reader.ReadBytes(2)
             ' The first byte is passed as the high part, so bytes &H10, &H00 give "$1000".
-            loadAdress = hex2string(Convert.ToInt16(tmpByte(0)), Convert.ToInt16(tmpByte(1)))
+            loadAdress = hex2string(tmpByte(0), tmpByte(1))
 
             'Get initaddress
             tmpByte = reader.ReadBytes(2)
-            initAdress = hex2string(Convert.ToInt16(tmpByte(0)), Convert.ToInt16(tmpByte(1)))
+            initAdress = hex2string(tmpByte(0), tmpByte(1))
 
             'Get playaddress
             tmpByte = reader.ReadBytes(2)
-            playAdress = hex2string(Convert.ToInt16(tmpByte(0)), Convert.ToInt16(tmpByte(1)))
+            playAdress = hex2string(tmpByte(0), tmpByte(1))
 
 
             'Get number of subsongs
@@ -122,7 +122,7 @@ Public Class Sidtune
 
             'Get title
             Title = New String(reader.ReadChars(31))
-            Dim strings As String
+            Dim flagBits As String
             Dim pos = InStr(Title, vbNullChar)
             If pos <> 0 Then
                 ' pos is 1-based, so the kept text still ends with the null character. The status
@@ -148,26 +148,26 @@ Public Class Sidtune
             tmpChar = reader.ReadChar()
 
             'Read next 2 bytes
-            strings = ""
+            flagBits = ""
             Viceoptions = ""
-            strings = IntToBinString(Convert.ToInt16(reader.ReadByte()))
+            flagBits = IntToBinString(reader.ReadByte())
             ' The second call replaces the first result, so the clock and chip checks below see
             ' only the second flag byte. Both reads still move the stream past both bytes.
-            strings = IntToBinString(Convert.ToInt16(reader.ReadByte()))
+            flagBits = IntToBinString(reader.ReadByte())
 
             'get SIDClockspeed
-            If strings.Substring(12, 2) = "00" Then
+            If flagBits.Substring(12, 2) = "00" Then
                 SIDClockspeed = "<?>"
                 ' An unknown clock or "both clocks" falls back to Sidtool.ViceSidclock, and the
                 ' chip check below does the same with Sidtool.ViceSIDModel.
                 Viceoptions = Sidtool.ViceSidclock
-            ElseIf strings.Substring(12, 2) = "01" Then
+            ElseIf flagBits.Substring(12, 2) = "01" Then
                 SIDClockspeed = "PAL"
                 Viceoptions = "-pal"
-            ElseIf strings.Substring(12, 2) = "10" Then
+            ElseIf flagBits.Substring(12, 2) = "10" Then
                 SIDClockspeed = "NTSC"
                 Viceoptions = "-ntsc"
-            ElseIf strings.Substring(12, 2) = "11" Then
+            ElseIf flagBits.Substring(12, 2) = "11" Then
                 SIDClockspeed = "PAL&NTSC"
                 Viceoptions = Sidtool.ViceSidclock
             Else
@@ -175,16 +175,16 @@ Public Class Sidtune
             End If
 
             'get SIDChip
-            If strings.Substring(10, 2) = "00" Then
+            If flagBits.Substring(10, 2) = "00" Then
                 SIDChip = "<?>"
                 Viceoptions += " " + Sidtool.ViceSIDModel
-            ElseIf strings.Substring(10, 2) = "01" Then
+            ElseIf flagBits.Substring(10, 2) = "01" Then
                 SIDChip = "6581"
                 Viceoptions += " -sidmodel 0"
-            ElseIf strings.Substring(10, 2) = "10" Then
+            ElseIf flagBits.Substring(10, 2) = "10" Then
                 SIDChip = "8580"
                 Viceoptions += " -sidmodel 1"
-            ElseIf strings.Substring(10, 2) = "11" Then
+            ElseIf flagBits.Substring(10, 2) = "11" Then
                 SIDChip = "Any"
                 Viceoptions += " " + Sidtool.ViceSIDModel
             Else
@@ -195,10 +195,10 @@ Public Class Sidtune
             tmpByte = reader.ReadBytes(1)
             ' The page byte becomes the high part, so &H04 gives "$0400", while pageLength below
             ' gives "$0004".
-            startPage = hex2string(Convert.ToInt16(tmpByte(0)), 0)
+            startPage = hex2string(tmpByte(0), 0)
             'get PageLength
             tmpByte = reader.ReadBytes(1)
-            pageLength = hex2string(0, Convert.ToInt16(tmpByte(0)))
+            pageLength = hex2string(0, tmpByte(0))
 
             reader.Close()
             fstream.Close()
@@ -215,9 +215,9 @@ Public Class Sidtune
         ' Get default playtime if Songlengths.txt is available
         '********************************************************************************************
         Dim line As String
-        Dim inifile As IO.StreamReader = Nothing
+        Dim songlengths As IO.StreamReader = Nothing
         Try
-            inifile = New IO.StreamReader(hvsc + "\DOCUMENTS\Songlengths.txt", System.Text.Encoding.Default)
+            songlengths = New IO.StreamReader(hvsc + "\DOCUMENTS\Songlengths.txt", System.Text.Encoding.Default)
             Dim currentsongpath As String
             ' Builds the "; /dir/file.sid" comment line. The line after it holds this tune's
             ' times.
@@ -226,10 +226,10 @@ Public Class Sidtune
 
             ' If no line matches, PlaytimeinSecs keeps its previous value. Only an exception, such
             ' as a missing list, sets 120.
-            Do While inifile.EndOfStream = False
-                line = inifile.ReadLine()
+            Do While songlengths.EndOfStream = False
+                line = songlengths.ReadLine()
                 If line = currentsongpath Then
-                    line = inifile.ReadLine()
+                    line = songlengths.ReadLine()
                     ' Remove Possible (G) Extensions 
                     'Lemon.sid=03:15 (G)
                     line = line.Replace("(G)", "")
@@ -261,9 +261,9 @@ Public Class Sidtune
                     Exit Do
                 End If
             Loop
-            inifile.Close()
+            songlengths.Close()
         Catch ex As Exception
-            If Not IsNothing(inifile) Then inifile.Close()
+            If Not IsNothing(songlengths) Then songlengths.Close()
             PlaytimeinSecs = 120
             Sidtool.Statusbar.Text = "Songlength entry not found. Using default of 120 seconds."
         End Try
@@ -303,26 +303,26 @@ Public Class Sidtune
             start += 1
             If Player = "sidplay2" Then
                 pid = Shell(Application.StartupPath + "\tools\sidplay2.exe -o" & Currentsong & " " & """" & Fullpath & """", hidestyle)
-                Sidtool.Statusbar.Text = "Launching SIDPlay2 for " & Title.ToString.Replace(vbNullChar, "") & " by " _
-                                         & Author.ToString.Replace(vbNullChar, "") & " ... (" & pid & ")"
+                Sidtool.Statusbar.Text = "Launching SIDPlay2 for " & Title.Replace(vbNullChar, "") & " by " _
+                                         & Author.Replace(vbNullChar, "") & " ... (" & pid & ")"
             ElseIf Player = "tinysid" Then
                 pid = Shell(Application.StartupPath + "\tools\tinysid """ & Fullpath & """ " & Currentsong, hidestyle)
-                Sidtool.Statusbar.Text = "Launching TinySID for " & Title.ToString.Replace(vbNullChar, "") & " by " _
-                                         & Author.ToString.Replace(vbNullChar, "") & " ... (" & pid & ")"
+                Sidtool.Statusbar.Text = "Launching TinySID for " & Title.Replace(vbNullChar, "") & " by " _
+                                         & Author.Replace(vbNullChar, "") & " ... (" & pid & ")"
             ElseIf Player = "x64" Then
                 ' The tune's clock and chip options, then the VICE options of the dialog; Viceoptions
                 ' itself stays as Load set it, so a relaunch does not repeat them.
                 Dim options As String = Viceoptions + " " + Sidtool.ViceOptionString
                 pid = Shell(Application.StartupPath + "\tools\winvice\x64 -keepenv -sidengine 1 -residsamp 1 -vsid -tune " & Currentsong.ToString & " " & options & " """ & Fullpath & """", hidestyle)
-                Sidtool.Statusbar.Text = "Launching WinVice for " & Title.ToString.Replace(vbNullChar, "") & " by " _
-                                         & Author.ToString.Replace(vbNullChar, "") & " ... (" & options & ")" _
+                Sidtool.Statusbar.Text = "Launching WinVice for " & Title.Replace(vbNullChar, "") & " by " _
+                                         & Author.Replace(vbNullChar, "") & " ... (" & options & ")" _
                                          & " (" & pid & ")"
             ElseIf Player = "hoxs64" Then
                 ' Hoxs64 gets a zero-based song number. Subtraction binds tighter than &, so song
                 ' 3 passes "2".
                 pid = Shell(Sidtool.HoxsPath + "\hoxs64.exe -autoload """ + Fullpath + """ " & Currentsong - 1, hidestyle)
-                Sidtool.Statusbar.Text = "Launching Hoxs64 for " & Title.ToString.Replace(vbNullChar, "") & " by " _
-                                         & Author.ToString.Replace(vbNullChar, "") & " ... (" & pid & ")"
+                Sidtool.Statusbar.Text = "Launching Hoxs64 for " & Title.Replace(vbNullChar, "") & " by " _
+                                         & Author.Replace(vbNullChar, "") & " ... (" & pid & ")"
             End If
             processdata = Process.GetProcessesByName(Player)
         Loop While (start < 100 And processdata.Length = 0)

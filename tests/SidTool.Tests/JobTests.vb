@@ -239,14 +239,14 @@ Public Class JobTests
         Dim form = StartForm(MakeCollection(), "<AutoPlayCL>False</AutoPlayCL>")
         SelectFolder(form, "MUSICIANS", "H", "Hubbard_Rob")
         SelectTune(form, "Commando.sid")
-        Handle(form, "Me_KeyPress", New KeyEventArgs(Keys.Control Or Keys.C))
+        Handle(form, "Me_KeyDown", New KeyEventArgs(Keys.Control Or Keys.C))
         Assert.Equal("/MUSICIANS/H/Hubbard_Rob/Commando.sid", Clipboard.GetText())
         form.rbSTILSearch.Checked = True
         form.Search.Text = "tune note"
         form.btnSearch.PerformClick()
         form.SearchResults.Items(0).Selected = True
         Clipboard.Clear()
-        Handle(form, "Me_KeyPress", New KeyEventArgs(Keys.Control Or Keys.C))
+        Handle(form, "Me_KeyDown", New KeyEventArgs(Keys.Control Or Keys.C))
         Assert.Equal("/MUSICIANS/H/Hubbard_Rob/Commando.sid", Clipboard.GetText())
         form.Close()
     End Sub
