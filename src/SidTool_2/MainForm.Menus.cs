@@ -50,11 +50,11 @@ namespace SidTool_2
         }
 
 
-        void EndisableStuff(bool what)
+        void SetViewsEnabled(bool enabled)
         {
-            this.HVSCFolderView.Enabled = what;
-            this.SidList.Enabled = what;
-            this.PlayList.Enabled = what;
+            this.HVSCFolderView.Enabled = enabled;
+            this.SidList.Enabled = enabled;
+            this.PlayList.Enabled = enabled;
         }
 
         // build search db
@@ -74,7 +74,7 @@ namespace SidTool_2
 
             StopSid();
             this.buildSearchDBToolStripMenuItem.Enabled = false;
-            EndisableStuff(false);
+            SetViewsEnabled(false);
 
 
             // The build runs synchronously on the UI thread, so the views are disabled beforehand
@@ -92,7 +92,7 @@ namespace SidTool_2
                 
             MessageBox.Show("Search database created.");
 
-            EndisableStuff(true);
+            SetViewsEnabled(true);
             this.buildSearchDBToolStripMenuItem.Enabled = true;
 
             // Reloads the freshly written database so searches use it at once.
@@ -225,8 +225,7 @@ namespace SidTool_2
             sCurrentSidNode = this.SidList.SelectedNode.FullPath;
             // Stored as "<composer path>#<sid node>"; GetSavedNode_Click splits on '#' to restore
             // both selections.
-            string savednode = sCurrentComposerNode + "#" + sCurrentSidNode;
-            this.options.SavedNode = savednode;
+            this.options.SavedNode = sCurrentComposerNode + "#" + sCurrentSidNode;
             frmOptions.SaveConfig(this.options);
         }
 
@@ -305,8 +304,7 @@ namespace SidTool_2
         private ListViewItem GetItemFromPoint(ListView listView, Point mousePosition)
         {
             Point lvLocation = listView.PointToClient(mousePosition);
-            ListViewItem lvItem = listView.GetItemAt(lvLocation.X, lvLocation.Y);
-            return lvItem;
+            return listView.GetItemAt(lvLocation.X, lvLocation.Y);
         }
 
         private void PlayList_MouseDown(object sender, MouseEventArgs e)

@@ -1,5 +1,4 @@
 using System;
-using System.Collections;
 using System.IO;
 using System.Windows.Forms;
 using System.Drawing;
@@ -124,29 +123,15 @@ public partial class MainForm
 
 		if (HasSubnodes(tn) & bSubDirs)
 		{
-			IEnumerator nodeEnumerator = null;
-			try
+			foreach (TreeNode subnode in tn.Nodes)
 			{
-				nodeEnumerator = tn.Nodes.GetEnumerator();
-
-				while (nodeEnumerator.MoveNext())
+				// (Recursion) Going into subnodes first, then coming back up
+				if (SearchDirectories(pattern, subnode))
 				{
-					// (Recursion) Going into subnodes first, then coming back up
-					if (SearchDirectories(pattern, (TreeNode)nodeEnumerator.Current))
-					{
-						// This counts subnodes that hit at every level, so one deep hit is counted
-						// once per ancestor.
-						iSearchHits++;
-						bSubhits = true; // Something found in subs..
-					}
-				}
-			}
-			finally
-			{
-				// Dispose if is IDisposable
-				if (nodeEnumerator is IDisposable)
-				{
-					(nodeEnumerator as IDisposable)?.Dispose();
+					// This counts subnodes that hit at every level, so one deep hit is counted
+					// once per ancestor.
+					iSearchHits++;
+					bSubhits = true; // Something found in subs..
 				}
 			}
 		}
@@ -266,7 +251,7 @@ public partial class MainForm
 		// Some borked results could lead to errors in HIDEDIR function
 		while (nCur != null)
 		{
-			SearchDirectories(Search.Text.Replace(' ', ' '), nCur);
+			SearchDirectories(Search.Text, nCur);
 			try
 			{
 				nCur = nCur.NextNode; // RootComposersnode Child 1 - Child n
@@ -452,9 +437,6 @@ public partial class MainForm
 		{
 			SetStatusText("Played " + sidDetails.Title + " for " + iTickercount + " seconds");
 		}
-
-		if (iTickercount < 15) return;
-		_ = iTickercount;
 	}
 
 	#endregion
@@ -486,29 +468,25 @@ public partial class MainForm
 				SidTune(sHvscPath, (olddir + @"\" + dir).Replace(sHvscPath + @"\", ""),
 					file.Name, "");
 			sidDetails = Sid.GetSidDetails();
-			// Runs the body exactly once: 1 > 0 passes, then 0 > 0 ends the loop.
-			for (var i = 1; i-- > 0;)
-			{
-				// Record layout: relative folder '#' file name '#', then sixteen fields each
-				// ending in '|', then CRLF.
-				entries = (olddir + @"\" + dir).Replace(sHvscPath + @"\", "") + '#' + file.Name + '#';
-				entries = entries + sidDetails.Md5 + @"|";
-				entries = entries + sidDetails.Title + @"|";
-				entries = entries + sidDetails.Author + @"|";
-				entries = entries + sidDetails.Released + @"|";
-				entries = entries + sidDetails.PlaytimeinSecs + @"|";
-				entries = entries + sidDetails.Versionnumber + @"|";
-				entries = entries + sidDetails.Sidversion + @"|";
-				entries = entries + sidDetails.SIDChip + @"|";
-				entries = entries + sidDetails.SIDClockspeed + @"|";
-				entries = entries + sidDetails.Subsongs + @"|";
-				entries = entries + sidDetails.dataOffset + @"|";
-				entries = entries + sidDetails.loadAdress + @"|";
-				entries = entries + sidDetails.initAdress + @"|";
-				entries = entries + sidDetails.playAdress + @"|";
-				entries = entries + sidDetails.startPage + @"|";
-				entries = entries + sidDetails.pageLength + @"|" + "\r\n";
-			}
+			// Record layout: relative folder '#' file name '#', then sixteen fields each
+			// ending in '|', then CRLF.
+			entries = (olddir + @"\" + dir).Replace(sHvscPath + @"\", "") + '#' + file.Name + '#';
+			entries = entries + sidDetails.Md5 + @"|";
+			entries = entries + sidDetails.Title + @"|";
+			entries = entries + sidDetails.Author + @"|";
+			entries = entries + sidDetails.Released + @"|";
+			entries = entries + sidDetails.PlaytimeinSecs + @"|";
+			entries = entries + sidDetails.Versionnumber + @"|";
+			entries = entries + sidDetails.Sidversion + @"|";
+			entries = entries + sidDetails.SIDChip + @"|";
+			entries = entries + sidDetails.SIDClockspeed + @"|";
+			entries = entries + sidDetails.Subsongs + @"|";
+			entries = entries + sidDetails.dataOffset + @"|";
+			entries = entries + sidDetails.loadAdress + @"|";
+			entries = entries + sidDetails.initAdress + @"|";
+			entries = entries + sidDetails.playAdress + @"|";
+			entries = entries + sidDetails.startPage + @"|";
+			entries = entries + sidDetails.pageLength + @"|" + "\r\n";
 
 			// Entries are appended, so running this again adds duplicate lines.
 			File.AppendAllText(Path.Combine(Application.StartupPath, @"SidDB.sdb"),

@@ -15,9 +15,9 @@ namespace SidTool_2
 		{
 			string response;
 			HttpWebRequest request = WebRequest.CreateHttp(Properties.Settings.Default.Top100Url);
-			using (HttpWebResponse response1 = (HttpWebResponse)request.GetResponse())
+			using (HttpWebResponse webResponse = (HttpWebResponse)request.GetResponse())
 			{
-				using (StreamReader reader = new StreamReader(response1.GetResponseStream()))
+				using (StreamReader reader = new StreamReader(webResponse.GetResponseStream()))
 				{
 					response = reader.ReadToEnd();
 				}

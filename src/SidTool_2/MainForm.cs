@@ -16,7 +16,6 @@ namespace SidTool_2
             var bNextSong = false;
 
             iTickercount += 1;
-            var iTickercount2 = Convert.ToInt16(iTickercount);
 
             var txtfile = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "clreq.txt");
             if (File.Exists(txtfile))
@@ -41,7 +40,7 @@ namespace SidTool_2
             if (!bIsPlaying) return;
             // The display treats each tick as one second. Seconds are padded to two digits, e.g.
             // 65 ticks show seconds "05".
-            var sPlayMins = Convert.ToString(Convert.ToDouble(iTickercount / 60));
+            var sPlayMins = Convert.ToString(iTickercount / 60);
             var sPlaySecs = Convert.ToString(iTickercount % 60);
             if (sPlaySecs.Length == 1) sPlaySecs = "0" + sPlaySecs;
 
@@ -61,7 +60,7 @@ namespace SidTool_2
                     lblSidPlayTime.Text = "*" + lblSidPlayTime.Text;
                 }
 
-            if (iTickercount2 >= sidPlaytime)
+            if (iTickercount >= sidPlaytime)
                 bNextSong = true;
 
             try
@@ -177,8 +176,8 @@ namespace SidTool_2
             var nodesList = EnumerateAllTreeNodes<TreeNode>(HVSCFolderView);
             var rand = new Random();
             HVSCFolderView.BeginUpdate();
-            var Item1 = rand.Next(0, nodesList.Count());
-            HVSCFolderView.SelectedNode = nodesList[Item1];
+            var index = rand.Next(0, nodesList.Count());
+            HVSCFolderView.SelectedNode = nodesList[index];
 
             if (SidList.GetNodeCount(false) == 0)
             {
@@ -227,10 +226,10 @@ namespace SidTool_2
             if (parentNode != null && parentNode.Nodes.Count == 0)
                 return new List<T>();
 
-            var entryCount = (parentNode != null ? parentNode.Nodes : tree.Nodes).Cast<T>().ToList();
+            var children = (parentNode != null ? parentNode.Nodes : tree.Nodes).Cast<T>().ToList();
             var nodes = new List<T>(1024);
-            nodes.AddRange(entryCount);
-            entryCount.ForEach(n => { nodes.AddRange(EnumerateAllTreeNodes(tree, n)); });
+            nodes.AddRange(children);
+            children.ForEach(n => { nodes.AddRange(EnumerateAllTreeNodes(tree, n)); });
 
             return nodes;
         }
@@ -258,7 +257,7 @@ namespace SidTool_2
                 // Strips count suffixes such as " (95)" from node text so the node path matches
                 // the folder on disk, e.g. "Composer (95)" becomes "Composer".
                 var regex = new Regex(@" \(\d*\)*");
-                var composerPath = @"" + sHvscPath + @"\" + regex.Replace(tn.FullPath, "") + @"\";
+                var composerPath = sHvscPath + @"\" + regex.Replace(tn.FullPath, "") + @"\";
 
                 SetStatusText("Searching filenames...");
                 // Filename pass: matches the pattern anywhere in the name, e.g. "x" becomes
@@ -286,7 +285,6 @@ namespace SidTool_2
                         var sKeyName = "/" + GetPathFromNodeName(sComposerNode) + "/" + Sid.Name;
                         if (dicSTILDetails.ContainsKey(sKeyName))
                         {
-                            var reg = new Regex(Regex.Escape(sSearchPattern), RegexOptions.IgnoreCase);
                             // STIL text is matched as a plain, case-sensitive substring.
                             if (dicSTILDetails[sKeyName].Contains(sSearchPattern))
                             {
@@ -305,8 +303,7 @@ namespace SidTool_2
                             // Database entries are matched with the wildcard pattern turned into a
                             // regex, ignoring case.
                             var reg = new Regex(WildCardToRegular(sSearchPattern), RegexOptions.IgnoreCase);
-                            var sValue = dicSearchDB[GetPathFromNodeName(tn.FullPath) + @"\" + Sid.Name]
-                                .ToString();
+                            var sValue = dicSearchDB[GetPathFromNodeName(tn.FullPath) + @"\" + Sid.Name];
                             if (reg.IsMatch(sValue))
                             {
                                 bReturn = true;
@@ -817,17 +814,17 @@ namespace SidTool_2
                 var sSong = sidDetails.Title;
                 var sComposerNode = sCurrentComposerNode.ToString();
                 var sSidNode = sCurrentSidNode.ToString();
-                var sSong2 = iCurrentSong.ToString();
-                var sSongLength = sidDetails.PlaytimeDisplay.ToString();
-                var sRelease = sidDetails.Released.ToString();
-                var sRelease2 = sidDetails.SIDChip.ToString();
+                var sSubtune = iCurrentSong.ToString();
+                var sSongLength = sidDetails.PlaytimeDisplay;
+                var sRelease = sidDetails.Released;
+                var sChip = sidDetails.SIDChip;
 
                 // Column layout shared by save, load and playback: 0 title, 1 author, 2 "subtune /
                 // total", 3 length, 4 file node, 5 composer node, 6 released, 7 chip, 8 spare.
                 PlayList.View = View.Details;
                 var liData = PlayList.Items.Add(sSong);
                 liData.SubItems.Add(sComposer);
-                liData.SubItems.Add(sSong2 + " / " + sidDetails.Subsongs);
+                liData.SubItems.Add(sSubtune + " / " + sidDetails.Subsongs);
                 liData.SubItems.Add(sSongLength);
                 liData.SubItems.Add(sSidNode);
                 liData.SubItems.Add(sComposerNode);
@@ -835,7 +832,7 @@ namespace SidTool_2
                 try
                 {
                     liData.SubItems.Add(sRelease);
-                    liData.SubItems.Add(sRelease2);
+                    liData.SubItems.Add(sChip);
                     liData.SubItems.Add("");
                 }
                 catch
@@ -951,7 +948,7 @@ namespace SidTool_2
                 using (var file = new StreamReader(filename, true))
                 {
                     var item = new string[9];
-                    var iSpaces = 0;
+                    var iRecords = 0;
                     while (!file.EndOfStream)
                     {
                         // Playlist files hold records in several layouts, told apart by content.
@@ -992,7 +989,7 @@ namespace SidTool_2
                             // Counts every six- or nine-field record. A six-field record met after
                             // at least one earlier such record marks the file for conversion to
                             // the current layout.
-                            iSpaces += 1;
+                            iRecords += 1;
 
                             if (item[0] != "")
                             {
@@ -1005,7 +1002,7 @@ namespace SidTool_2
                             }
                             else
                             {
-                                if (iSpaces > 1) bPLNotUpdated = true;
+                                if (iRecords > 1) bPLNotUpdated = true;
                             }
                         }
                     }
@@ -1088,7 +1085,7 @@ namespace SidTool_2
             //To prevent stuck playlist items on newsong
             if (Sid != null) StopSid();
 
-            for (int i = 0, loopTo = PlayList.Items.Count - 1; i <= loopTo; i++)
+            for (var i = 0; i < PlayList.Items.Count; i++)
                 PlayList.Items[i].BackColor = Color.White;
             BtnStopPlaying.Enabled = false;
             BtnStartPlaying.Enabled = true;

@@ -55,16 +55,14 @@ namespace SidTool_2
                     // model maps to -mn.
                     if (opts.ForceSidModel)
                     {
-                        string text = (opts.SidModel == "6581") ? "o" : "n";
-                        ProcessStartInfo startInfo = process.StartInfo;
-                        startInfo.Arguments = startInfo.Arguments + " -m" + text + " ";
+                        string modelLetter = (opts.SidModel == "6581") ? "o" : "n";
+                        process.StartInfo.Arguments += " -m" + modelLetter + " ";
                     }
                     if (opts.ForceSidSpeed)
                     {
-                        ProcessStartInfo startInfo2 = process.StartInfo;
                         // Only the first letter of SidSpeed is used, lowercased, e.g. "PAL" gives
                         // "-vp". An empty SidSpeed throws here and ends in the catch below.
-                        startInfo2.Arguments = startInfo2.Arguments + "-v" + opts.SidSpeed.Substring(0, 1).ToLower() + " ";
+                        process.StartInfo.Arguments += "-v" + opts.SidSpeed.Substring(0, 1).ToLower() + " ";
                     }
                     process.StartInfo.FileName = Path.Combine(Application.StartupPath, REL_PATH_SIDPLAYFP);
                     process.StartInfo.Arguments = process.StartInfo.Arguments + " \"" + Path.GetFullPath(Fullpath) + "\" -o" + CurrentSong;
@@ -73,53 +71,45 @@ namespace SidTool_2
                 else if (Player == "vsid_legacy" || Fullpath.Contains("_3SID"))
                 {
                     // Turns the model name into the numeric id passed to -sidenginemodel.
-                    string sidModelIdFromName = GetSidModelIdFromName(opts.SidModel);
+                    string sidModelId = GetSidModelIdFromName(opts.SidModel);
                     process.StartInfo.FileName = Path.Combine(Application.StartupPath, REL_PATH_VSID_LEGACY);
                     // This assignment sets Arguments afresh. Every later flag is appended after
                     // the tune number.
                     process.StartInfo.Arguments = " -tune " + CurrentSong;
                     if (opts.ForceSidModel)
                     {
-                        ProcessStartInfo startInfo3 = process.StartInfo;
-                        startInfo3.Arguments = startInfo3.Arguments + " -sidenginemodel " + sidModelIdFromName.ToLower() + " ";
+                        process.StartInfo.Arguments += " -sidenginemodel " + sidModelId.ToLower() + " ";
                     }
                     if (opts.ForceSidSpeed)
                     {
-                        ProcessStartInfo startInfo4 = process.StartInfo;
-                        startInfo4.Arguments = startInfo4.Arguments + " -" + opts.SidSpeed.ToLower() + " ";
+                        process.StartInfo.Arguments += " -" + opts.SidSpeed.ToLower() + " ";
                     }
                     // The confirm-exit flag is added only when the player window is visible.
                     if (opts.WindowStyle != "Hidden")
                     {
-                        ProcessStartInfo startInfo5 = process.StartInfo;
-                        startInfo5.Arguments += " +confirmexit ";
+                        process.StartInfo.Arguments += " +confirmexit ";
                     }
-                    ProcessStartInfo startInfo6 = process.StartInfo;
-                    startInfo6.Arguments = startInfo6.Arguments + " \"" + Fullpath + "\"";
+                    process.StartInfo.Arguments += " \"" + Fullpath + "\"";
                     process.StartInfo.WindowStyle = (opts.WindowStyle == "Hidden") ? ProcessWindowStyle.Hidden : ((opts.WindowStyle == "Minimized") ? ProcessWindowStyle.Minimized : ProcessWindowStyle.Normal);
                 }
                 else if (Player == "vsid" || Fullpath.Contains("_3SID"))
                 {
-                    string sidModelIdFromName2 = GetSidModelIdFromName(opts.SidModel);
+                    string sidModelId = GetSidModelIdFromName(opts.SidModel);
                     process.StartInfo.FileName = Path.Combine(Application.StartupPath, REL_PATH_VSID);
                     process.StartInfo.Arguments = " -tune " + CurrentSong;
                     if (opts.ForceSidModel)
                     {
-                        ProcessStartInfo startInfo7 = process.StartInfo;
-                        startInfo7.Arguments = startInfo7.Arguments + " -sidenginemodel " + sidModelIdFromName2.ToLower() + " ";
+                        process.StartInfo.Arguments += " -sidenginemodel " + sidModelId.ToLower() + " ";
                     }
                     if (opts.ForceSidSpeed)
                     {
-                        ProcessStartInfo startInfo8 = process.StartInfo;
-                        startInfo8.Arguments = startInfo8.Arguments + " -" + opts.SidSpeed.ToLower() + " ";
+                        process.StartInfo.Arguments += " -" + opts.SidSpeed.ToLower() + " ";
                     }
                     if (opts.WindowStyle != "Hidden")
                     {
-                        ProcessStartInfo startInfo9 = process.StartInfo;
-                        startInfo9.Arguments += " +confirmonexit ";
+                        process.StartInfo.Arguments += " +confirmonexit ";
                     }
-                    ProcessStartInfo startInfo10 = process.StartInfo;
-                    startInfo10.Arguments = startInfo10.Arguments + " \"" + Fullpath + "\"";
+                    process.StartInfo.Arguments += " \"" + Fullpath + "\"";
                     process.StartInfo.WindowStyle = (opts.WindowStyle == "Hidden") ? ProcessWindowStyle.Hidden : ((opts.WindowStyle == "Minimized") ? ProcessWindowStyle.Minimized : ProcessWindowStyle.Normal);
                 }
                 // If no branch matched, for example an unknown Player name, FileName is still

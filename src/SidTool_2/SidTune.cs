@@ -145,7 +145,7 @@ namespace SidTool_2
         /// <param name="songNum"></param>
         public void SetCurrentSubSong(int songNum)
         {
-            this.iCurrentSong = (songNum);
+            this.iCurrentSong = songNum;
         }
 
         /// <summary>
@@ -318,7 +318,6 @@ namespace SidTool_2
                 // then uses the default play time from the options.
                 int[] times = dicPlaytimes[md5];
                 sidDetails.PlaytimeinSecs = times[iCurrentSong - 1];
-                TimeSpan.FromSeconds(times[iCurrentSong - 1]);
 
                 return times[iCurrentSong - 1];
             }
@@ -367,7 +366,7 @@ namespace SidTool_2
             int num = 15;
             do
             {
-                text = ((intNumber & (long)Math.Round(Math.Pow(2.0, (double)num))) != Math.Pow(2.0, (double)num)) ? (text + "0") : (text + "1");
+                text = ((intNumber & (1 << num)) != (1 << num)) ? (text + "0") : (text + "1");
                 num--;
             }
             while (num >= 0);
@@ -385,7 +384,7 @@ namespace SidTool_2
             sidDetails = new SidDetails();
             try
             {
-                byte[] arrBytes = new byte[4];
+                byte[] arrBytes;
                 // Read access only; the using closes the file when a header read throws.
                 using var fs = new FileStream(sFullpath, FileMode.Open, FileAccess.Read);
                 BinaryReader br = new BinaryReader(fs, Encoding.Default);
@@ -415,23 +414,23 @@ namespace SidTool_2
                 // Get the load address
                 arrBytes = br.ReadBytes(2);
                 // The high byte comes first, e.g. 0x10 0x00 gives "$1000".
-                sidDetails.loadAdress = Hex2String(Convert.ToInt16(arrBytes[0]), Convert.ToInt16(arrBytes[1]));
+                sidDetails.loadAdress = Hex2String(arrBytes[0], arrBytes[1]);
 
                 // Get the Init address
                 arrBytes = br.ReadBytes(2);
-                sidDetails.initAdress = Hex2String(Convert.ToInt16(arrBytes[0]), Convert.ToInt16(arrBytes[1]));
+                sidDetails.initAdress = Hex2String(arrBytes[0], arrBytes[1]);
 
                 // Get the Play address
                 arrBytes = br.ReadBytes(2);
-                sidDetails.playAdress = Hex2String(Convert.ToInt16(arrBytes[0]), Convert.ToInt16(arrBytes[1]));
+                sidDetails.playAdress = Hex2String(arrBytes[0], arrBytes[1]);
 
                 // Get the number of subsongs
                 arrBytes = br.ReadBytes(2);
-                sidDetails.Subsongs = Convert.ToInt32(arrBytes[1].ToString());
+                sidDetails.Subsongs = arrBytes[1];
 
                 // Get the number of the Start song
                 arrBytes = br.ReadBytes(2);
-                sidDetails.Startsong = Convert.ToInt32(arrBytes[1].ToString());
+                sidDetails.Startsong = arrBytes[1];
                 sidDetails.Currentsong = sidDetails.Startsong;
                 // The sub song starts at the header's start song and indexes the playtime array
                 // 1-based.
@@ -462,23 +461,23 @@ namespace SidTool_2
                 string chip= "";
                 // Reset so options from an earlier load are not kept.
                 sViceoptions = "";
-                chip = IntToBinString(Convert.ToInt16((br.ReadByte())));
+                chip = IntToBinString(br.ReadByte());
                 // The flags word is big-endian. The first read is discarded and only the low byte
                 // is kept. Substring(12,2) is bits 3-2: 01 PAL, 10 NTSC, 11 both, 00 unknown. E.g.
                 // 0x14 gives "0000000000010100", so PAL.
-                chip = IntToBinString(Convert.ToInt16((br.ReadByte())));
+                chip = IntToBinString(br.ReadByte());
 
                 // Find if sid is PAL or NTSC
-                if (String.Compare(chip.Substring(12, 2), "00", false) == 0)
+                if (chip.Substring(12, 2) == "00")
                 {
                     sidDetails.SIDClockspeed = "<?>";
                 }
-                else if (String.Compare(chip.Substring(12, 2), "01", false) == 0)
+                else if (chip.Substring(12, 2) == "01")
                 {
                     sidDetails.SIDClockspeed = "PAL";
                     sViceoptions = "-pal";
                 }
-                else if (String.Compare(chip.Substring(12, 2), "10", false) == 0)
+                else if (chip.Substring(12, 2) == "10")
                 {
                     sidDetails.SIDClockspeed = "NTSC";
                     sViceoptions = "-ntsc";
@@ -490,18 +489,18 @@ namespace SidTool_2
 
                 // Substring(10,2) is bits 5-4: 01 or 00 gives 6581, 10 gives 8580, 11 gives Any.
                 // With 0x14 this is "01".
-                if (String.Compare(chip.Substring(10, 2), "00", false) == 0)
+                if (chip.Substring(10, 2) == "00")
                 {
                     sidDetails.SIDChip = "6581";
                 }
-                else if (String.Compare(chip.Substring(10, 2), "01", false) == 0)
+                else if (chip.Substring(10, 2) == "01")
                 {
                     sidDetails.SIDChip = "6581";
                     // Only "01" adds a Vice model option. "00" also shows 6581 but adds nothing.
                     sViceoptions += " -sidmodel 0";
 
                 }
-                else if (String.Compare(chip.Substring(10, 2), "10", false) == 0)
+                else if (chip.Substring(10, 2) == "10")
                 {
                     sidDetails.SIDChip = "8580";
 
@@ -516,11 +515,11 @@ namespace SidTool_2
                 arrBytes = br.ReadBytes(1);
                 // The start page is shown as a high byte, e.g. 0x04 gives "$0400". The page count
                 // is shown as a low byte, e.g. 0x20 gives "$0020".
-                sidDetails.startPage = Hex2String(Convert.ToInt16(arrBytes[0]), 0);
+                sidDetails.startPage = Hex2String(arrBytes[0], 0);
 
                 // Get the number of used pages from the start page
                 arrBytes = br.ReadBytes(1);
-                sidDetails.pageLength = Hex2String(0, Convert.ToInt16(arrBytes[0]));
+                sidDetails.pageLength = Hex2String(0, arrBytes[0]);
 
                 // The reader and stream are closed here, and GetHashFromSid then reads the whole
                 // file again.
@@ -548,15 +547,14 @@ namespace SidTool_2
         public string GetHashFromSid(string Filepath)
         {
 
-            string filename = Filepath;
             // Returns null for a missing file. GetPlayTime then falls back to the default play
             // time.
-            if (!File.Exists(filename))
+            if (!File.Exists(Filepath))
             {
-                MessageBox.Show("Not found: " + filename);
+                MessageBox.Show("Not found: " + Filepath);
                 return null;
             }
-            byte[] bytes = File.ReadAllBytes(filename);
+            byte[] bytes = File.ReadAllBytes(Filepath);
             byte[] hash = MD5.Create().ComputeHash(bytes);
             string hashString = "";
             foreach (var b in hash)
