@@ -268,21 +268,21 @@ namespace SidTool_2
                     iSearchHits = iSearchHits + lstSidFiles.GetLength(0);
                     bReturn = true;
 
-                    foreach (var Sid in lstSidFiles)
-                        searchResultFiles.Add(Sid.Name);
+                    foreach (var sidFile in lstSidFiles)
+                        searchResultFiles.Add(sidFile.Name);
                 }
 
                 SetStatusText("Searching STIL...");
                 lstSidFiles = new DirectoryInfo(composerPath).GetFiles("*.sid");
                 // A file that matches by name, STIL text and database entry is added and counted
                 // once for each source.
-                foreach (var Sid in lstSidFiles)
+                foreach (var sidFile in lstSidFiles)
                 {
                     // Search STIL for matching string
                     if (dicSTILDetails != null)
                     {
                         var sComposerNode = tn.FullPath.Replace('\\', '/');
-                        var sKeyName = "/" + GetPathFromNodeName(sComposerNode) + "/" + Sid.Name;
+                        var sKeyName = "/" + GetPathFromNodeName(sComposerNode) + "/" + sidFile.Name;
                         if (dicSTILDetails.ContainsKey(sKeyName))
                         {
                             // STIL text is matched as a plain, case-sensitive substring.
@@ -290,7 +290,7 @@ namespace SidTool_2
                             {
                                 bReturn = true;
                                 iSearchHits = iSearchHits + 1;
-                                searchResultFiles.Add(Sid.Name);
+                                searchResultFiles.Add(sidFile.Name);
                             }
                         }
                     }
@@ -298,17 +298,17 @@ namespace SidTool_2
                     SetStatusText("Searching database...");
 
                     if (dicSearchDB != null)
-                        if (dicSearchDB.ContainsKey(GetPathFromNodeName(tn.FullPath) + @"\" + Sid.Name))
+                        if (dicSearchDB.ContainsKey(GetPathFromNodeName(tn.FullPath) + @"\" + sidFile.Name))
                         {
                             // Database entries are matched with the wildcard pattern turned into a
                             // regex, ignoring case.
                             var reg = new Regex(WildCardToRegular(sSearchPattern), RegexOptions.IgnoreCase);
-                            var sValue = dicSearchDB[GetPathFromNodeName(tn.FullPath) + @"\" + Sid.Name];
+                            var sValue = dicSearchDB[GetPathFromNodeName(tn.FullPath) + @"\" + sidFile.Name];
                             if (reg.IsMatch(sValue))
                             {
                                 bReturn = true;
                                 iSearchHits = iSearchHits + 1;
-                                searchResultFiles.Add(Sid.Name);
+                                searchResultFiles.Add(sidFile.Name);
                             }
                         }
                 }
