@@ -307,9 +307,9 @@ Partial Public Class Sidtool
     End Sub
 
     Private Sub UpdateDisplay()
-        SidAuthor.Text = Sid.Author
-        SIDReleased.Text = Sid.Released
-        SidTitle.Text = Sid.Title
+        SidAuthor.Text = Sid.Author.ToString()
+        SIDReleased.Text = Sid.Released.ToString()
+        SidTitle.Text = Sid.Title.ToString()
         SIDStartsong.Text = Sid.Currentsong
         SIDSubsongs.Text = Sid.Subsongs
         SIDInit.Text = Sid.initAdress
