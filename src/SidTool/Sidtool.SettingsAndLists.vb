@@ -550,7 +550,7 @@ Partial Public Class Sidtool
 
     End Sub
 
-    Private Sub OtherOptionsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OtherOptionsToolStripMenuItem.Click
+    Private Sub SetHoxs64PathToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetHoxs64PathToolStripMenuItem.Click, OtherOptionsToolStripMenuItem.Click
 
         Dim BrowseFolder As New FolderBrowserDialog
         Dim Doit As DialogResult
@@ -607,22 +607,6 @@ Partial Public Class Sidtool
 
             Catch ex As Exception
             End Try
-        End If
-
-    End Sub
-
-    Private Sub SetHoxs64PathToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetHoxs64PathToolStripMenuItem.Click
-
-        Dim BrowseFolder As New FolderBrowserDialog
-        Dim Doit As DialogResult
-
-        BrowseFolder.Description = "Please select the 'Hoxs64' folder" + vbLf + vbCr
-
-        Doit = BrowseFolder.ShowDialog()
-
-        If Doit = DialogResult.OK Then
-            HoxsPath = BrowseFolder.SelectedPath
-            WriteINI()
         End If
 
     End Sub
