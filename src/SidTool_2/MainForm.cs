@@ -1025,45 +1025,9 @@ namespace SidTool_2
         private void BtnPlayListSave_Click(object sender, EventArgs e)
         {
             // Saves over the current default playlist without a dialog, in the same layout as
-            // SavePlayList.
+            // Save as.
             if (options.Playlist == "") return;
-
-            using (var output = new StreamWriter(options.Playlist, false, Encoding.UTF8))
-            {
-                try
-                {
-                    foreach (ListViewItem item in PlayList.Items)
-                    {
-                        if (item.SubItems[4].Text == "")
-                            continue;
-                        // Rows read from an older layout have six columns; the missing ones are saved empty.
-                        while (item.SubItems.Count < 9) item.SubItems.Add("");
-                        output.WriteLine(item.SubItems[0].Text.Trim().Replace("\0", string.Empty));
-                        output.WriteLine(item.SubItems[1].Text.Trim().Replace("\0", string.Empty));
-                        output.WriteLine(item.SubItems[2].Text.Trim().Replace("\0", string.Empty));
-                        output.WriteLine(item.SubItems[3].Text.Trim().Replace("\0", string.Empty));
-                        output.WriteLine(item.SubItems[4].Text.Trim().Replace("\0", string.Empty));
-                        output.WriteLine(item.SubItems[5].Text.Trim().Replace("\0", string.Empty));
-                        output.WriteLine(item.SubItems[6].Text.Trim().Replace("\0", string.Empty));
-                        output.WriteLine(item.SubItems[7].Text.Trim().Replace("\0", string.Empty));
-                        output.WriteLine(item.SubItems[8].Text.Trim().Replace("\0", string.Empty));
-                        output.WriteLine();
-                    }
-                }
-                catch
-                {
-                    UiTools.ShowErrorBox("An error occured while saving");
-                }
-
-                output.Close();
-            }
-
-            var Templist = new FileInfo(Path.Combine(Application.StartupPath, "templist.stl"));
-            Templist.Delete();
-
-            SetWindowTitle();
-            SetStatusText("Playlist saved!");
-            bPlayListChanged = false;
+            SavePlayList(options.Playlist);
         }
 
         private void BtnPlayListSaveAs_Click(object sender, EventArgs e)
